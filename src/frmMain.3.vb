@@ -1,0 +1,14 @@
+Option Strict On
+Option Explicit On 
+
+Imports brarorix.mm.common
+Imports System.Data.SqlServerCe
+Partial Public Class frmMain
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+
+End Class
