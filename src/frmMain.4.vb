@@ -245,6 +245,7 @@ Partial Public Class frmMain
         Me.tbrMain.Buttons.Add(Me.tbbReport)
         Me.tbrMain.Buttons.Add(Me.tbbNext2)
         Me.tbrMain.ImageList = Me.ImageList1
+        Me.tbrMain.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.tbbSearch.ImageIndex = 0
         Me.tbbEnquire.ImageIndex = 2
         Me.tbbView.ImageIndex = 1
@@ -965,6 +966,7 @@ Partial Public Class frmMain
         Me.Controls.Add(Me.pnlGrid)
         Me.Controls.Add(Me.pnlLoan)
         Me.Controls.Add(Me.tbrMain)
+        Me.ClientSize = New System.Drawing.Size(240, 300)
         Me.Menu = Me.mmuMain
         Me.Text = "Selnorex Movies"
     End Sub
