@@ -118,7 +118,7 @@ Module DatabaseText
             Case 2
                 OpRoot_Rec.CommandText = "Select Max(iEarnings) from trecords"
             Case 3
-                OpRoot_Rec.CommandText = "Select Min(iNominationsNo) from trecords"
+                OpRoot_Rec.CommandText = "Select Max(iNominationsNo) from trecords"
             Case 4
                 OpRoot_Rec.CommandText = "Select Max(iAwardsNo) from trecords"
             Case 5

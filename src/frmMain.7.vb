@@ -103,7 +103,7 @@ Partial Public Class frmMain
             ' populating does not trigger id lookups. The empty Catch means an empty grid just
             ' leaves the details cleared.
             If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) <> "" Then
-                Call PopulateView(CInt(dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 18)))
+                Call PopulateView(CInt(dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 19)))
             End If
 
         Catch
