@@ -31,8 +31,8 @@ Partial Public Class frmMain
             txtDetails_Play.Text = CStr(rsMovies(0).Item("iPlay"))
             txtDetails_Awards.Text = CStr(rsMovies(0).Item("iAwards"))
             txtDetails_Nominations.Text = CStr(rsMovies(0).Item("iNominations"))
-            nudDetails_Awards.Text = CStr(rsMovies(0).Item("iAwardsNo"))
-            nudDetails_Nominations.Text = CStr(rsMovies(0).Item("iNominationsNo"))
+            nudDetails_Awards.Value = CInt(rsMovies(0).Item("iAwardsNo"))
+            nudDetails_Nominations.Value = CInt(rsMovies(0).Item("iNominationsNo"))
             ' The format gives thousands separators and two decimals, for example 1234.5 shows as
             ' "1,234.50" and 0 as "0.00".
             txtDetails_Cost.Text = Microsoft.VisualBasic.Format((rsMovies(0).Item("iCost")), "##,###,###,##0.00")

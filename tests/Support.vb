@@ -64,10 +64,18 @@ Public Module Program
 
     Public ReadOnly Folder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
 
+    Private LastMain As frmMain
+
     ''' <summary>
-    ''' Starts frmMain as Sub Main does; a first start has no settings and no database.
+    ''' Starts frmMain as Sub Main does, after closing the one started before; a first start has no
+    ''' settings and no database. The closed form's grids let go of the shared tables first.
     ''' </summary>
     Public Function StartMain(Optional ByVal MyFirstStart As Boolean = True) As frmMain
+        If LastMain IsNot Nothing Then
+            LastMain.dgdEnquire.DataSource = Nothing
+            LastMain.dgdLoan.DataSource = Nothing
+            LastMain.Close()
+        End If
         If MyFirstStart Then
             If Directory.Exists(Folder & "settings") Then Directory.Delete(Folder & "settings", True)
             For Each MyFile As String In Directory.GetFiles(Folder, "*.sdf")
@@ -75,9 +83,9 @@ Public Module Program
             Next
         End If
         Boxes.Start()
-        Dim MyForm As New frmMain
-        MyForm.Show()
-        Return MyForm
+        LastMain = New frmMain
+        LastMain.Show()
+        Return LastMain
     End Function
 
     Public Sub AddRecord(ByVal MyTitle As String, ByVal MyCategory As String, ByVal MyYear As Integer, ByVal MyCost As Double, ByVal MyNominations As Integer)
