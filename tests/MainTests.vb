@@ -213,6 +213,64 @@ Public Class MainTests
         Assert.Equal(8L, Scalar("Select iLoanDays from tLoanHistory Where iToWhom='Ann'"))
     End Sub
 
+    <Fact>
+    Public Sub ExpiredTrialClosesUnlessRegistered()
+        gvDemoTimeLimit = 0
+        Try
+            ' Any answer but Yes closes the form in its Load; Mono's Show then fails on the closed form.
+            Record.Exception(Function() StartMain())
+            Assert.StartsWith("Trial period has expired.", Boxes.Shown.Last())
+            Assert.Empty(Application.OpenForms.OfType(Of frmMain)())
+        Finally
+            gvDemoTimeLimit = 30
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LoanCancelKeepsNoHistoryAndDueDateMustFollowOutDate()
+        Dim MyForm As frmMain = StartWithRecords()
+        MyForm.dgdEnquire.CurrentRowIndex = 0
+        Toolbar(MyForm, MyForm.tbbLoanPost)
+        MyForm.txtLoan_ToWhom.Text = "Bob"
+        SetDates(MyForm, Today, Today.AddDays(-1))
+        MyForm.bntLoan_Out.PerformClick()
+        Assert.Equal("Due date cannot be smaller than out date.", Boxes.Shown.Last())
+        SetDates(MyForm, Today, Today.AddDays(7))
+        MyForm.bntLoan_Out.PerformClick()
+        Assert.False(MyForm.lblLoan_Overdue.Visible)
+        MyForm.btnLoan_Cancel.PerformClick()
+        Assert.Equal("Loan cancelled!", Boxes.Shown.Last())
+        Assert.Equal("Available", MyForm.txtLoan_Status.Text)
+        Assert.Equal(0L, Scalar("Select Count(*) from tLoan"))
+        Assert.Equal(0L, Scalar("Select Count(*) from tLoanHistory"))
+    End Sub
+
+    <Fact>
+    Public Sub ExportsWriteTheListedRecordsAndLoans()
+        Dim MyForm As frmMain = StartWithRecords()
+        Dim MyFile As String = Folder & "export.txt"
+        File.Delete(MyFile)
+        Boxes.Start(MyFile)
+        MyForm.btnEnquire_Export.PerformClick()
+        Dim MyLines() As String = File.ReadAllLines(MyFile)
+        Assert.Equal(4, MyLines.Length)
+        Assert.StartsWith("Title,Director,Producer,", MyLines(0))
+        Assert.StartsWith("Brazil,Director Brazil,,,Comedy,,<NA>,<NA>,1985,0,1234.5,0,,0,,2,", MyLines(2))
+
+        MyForm.dgdEnquire.CurrentRowIndex = 0
+        Toolbar(MyForm, MyForm.tbbLoanPost)
+        MyForm.txtLoan_ToWhom.Text = "Ann"
+        SetDates(MyForm, Today, Today)
+        MyForm.bntLoan_Out.PerformClick()
+        MyForm.bntGrid_Loaned.PerformClick()
+        File.Delete(MyFile)
+        Boxes.Start(MyFile)
+        MyForm.bntGrid_Export.PerformClick()
+        MyLines = File.ReadAllLines(MyFile)
+        Assert.Equal("Title,Director,To Whom,Date Out,Date Due,RecordId,", MyLines(0))
+        Assert.StartsWith("Alien,Director Alien,Ann,", MyLines(1))
+    End Sub
+
     Private Sub SetDates(ByVal MyForm As frmMain, ByVal MyOut As Date, ByVal MyIn As Date)
         Dim MyPickers = MyForm.pnlLoan.Controls.OfType(Of DateTimePickerControl.DateTimePicker)()
         MyPickers.First(Function(p) p.Location = MyForm.lblDateOut.Location).Value = MyOut

@@ -71,7 +71,7 @@ Public Module Program
     ''' settings and no database. The closed form's grids let go of the shared tables first.
     ''' </summary>
     Public Function StartMain(Optional ByVal MyFirstStart As Boolean = True) As frmMain
-        If LastMain IsNot Nothing Then
+        If LastMain IsNot Nothing AndAlso Not LastMain.IsDisposed Then
             LastMain.dgdEnquire.DataSource = Nothing
             LastMain.dgdLoan.DataSource = Nothing
             LastMain.Close()
