@@ -1,5 +1,3 @@
-Imports System.IO
-
 ''' <summary>
 ''' Program folder, saved settings and the helpers that DatabaseText and frmMain share.
 ''' </summary>

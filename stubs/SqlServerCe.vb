@@ -3,8 +3,6 @@
 ' file through Mono.Data.Sqlite: "?" markers bind by position in the order the parameters were
 ' added, SQL CE's "int Identity(1,1) Primary Key" numbers rows from 1, and engine errors arrive
 ' as SqlCeException, whose NativeError is 0 for a table that does not exist.
-Imports System.Collections.Generic
-Imports System.IO
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
 
@@ -81,7 +79,7 @@ Namespace Global.System.Data.SqlServerCe
 
     Public Class SqlCeParameter
 
-        Public ParameterName As String
+        Friend ParameterName As String
         Public Value As Object
 
         Public Sub New(ByVal MyName As String, ByVal MyType As SqlDbType)
@@ -137,7 +135,7 @@ Namespace Global.System.Data.SqlServerCe
             mConnection = MyConnection
         End Sub
 
-        Public ReadOnly Property Connection() As SqlCeConnection
+        Friend ReadOnly Property Connection() As SqlCeConnection
             Get
                 Return mConnection
             End Get
