@@ -256,11 +256,17 @@ Public Class MainTests
         Assert.Equal(4, MyLines.Length)
         Assert.StartsWith("Title,Director,Producer,", MyLines(0))
         Assert.StartsWith("Brazil,Director Brazil,,,Comedy,,<NA>,<NA>,1985,0,1234.5,0,,0,,2,", MyLines(2))
+        MyForm.dgdEnquire.CurrentRowIndex = 2
+        File.Delete(MyFile)
+        Boxes.Start(MyFile)
+        MyForm.btnView_Export.PerformClick()
+        MyLines = File.ReadAllLines(MyFile)
+        Assert.Equal(2, MyLines.Length)
+        Assert.StartsWith("Cabaret,", MyLines(1))
 
         MyForm.dgdEnquire.CurrentRowIndex = 0
         Toolbar(MyForm, MyForm.tbbLoanPost)
         MyForm.txtLoan_ToWhom.Text = "Ann"
-        SetDates(MyForm, Today, Today)
         MyForm.bntLoan_Out.PerformClick()
         MyForm.bntGrid_Loaned.PerformClick()
         File.Delete(MyFile)
