@@ -127,9 +127,6 @@ Namespace Global.System.Data.SqlServerCe
         Private mConnection As SqlCeConnection
         Private mParameters As New SqlCeParameterCollection
 
-        Public Sub New()
-        End Sub
-
         Public Sub New(ByVal MyText As String, ByVal MyConnection As SqlCeConnection)
             CommandText = MyText
             mConnection = MyConnection
