@@ -257,12 +257,12 @@ Partial Public Class frmMain
                     lblAbout.Text = "Version (" & gvVersionNo & ")"
                 Else
                     Call MsgBox("Incorrect registration code", 0, gvMsgHeader)
-                    ' A wrong code, like declining, closes the main form while it is still
-                    ' loading, which ends use of the trial.
-                    Me.Close()
+                    ' A wrong code, like declining, closes the main form once it has loaded,
+                    ' which ends use of the trial.
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Close))
                 End If
             Else
-                Me.Close()
+                Me.BeginInvoke(New MethodInvoker(AddressOf Close))
             End If
 
 

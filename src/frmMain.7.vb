@@ -281,7 +281,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub btnView_Export_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnView_Export.Click, mitPop_Export.Click
         Try
-            If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) <> "" Then
+            If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) & "" <> "" Then
                 ' Exports the single record in the current grid row by its id.
                 Call gpDbExport(CInt(dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 19)))
             Else
@@ -351,7 +351,7 @@ Partial Public Class frmMain
 
     Private Sub btnEnquire_Export_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnEnquire_Export.Click
         Try
-            If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) <> "" Then
+            If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) & "" <> "" Then
                 ' 0 is passed instead of a record id, unlike the single-record export.
                 Call gpDbExport(0)
             Else
@@ -364,7 +364,7 @@ Partial Public Class frmMain
 
     Private Sub dgdEnquire_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles dgdEnquire.Click
         Try
-            If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) <> "" Then
+            If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) & "" <> "" Then
                 gvRecordId = CInt(dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 19))
                 Call PopulateView(gvRecordId)
             End If

@@ -180,7 +180,7 @@ Partial Public Class frmMain
 
             ' And evaluates both sides, so with no current row the cell at index -1 is still read
             ' and can throw. The catch swallows that and leaves the fields as they were.
-            If dgdLoan.CurrentRowIndex > -1 And dgdLoan(dgdLoan.CurrentRowIndex, 0) <> "" Then
+            If dgdLoan.CurrentRowIndex > -1 And dgdLoan(dgdLoan.CurrentRowIndex, 0) & "" <> "" Then
                 lPopulateFields()
             End If
 
@@ -218,7 +218,7 @@ Partial Public Class frmMain
     Private Sub bntGrid_Export_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bntGrid_Export.Click
 
         Try
-            If dgdLoan.CurrentRowIndex > -1 And dgdLoan(dgdLoan.CurrentRowIndex, 0) <> "" Then
+            If dgdLoan.CurrentRowIndex > -1 And dgdLoan(dgdLoan.CurrentRowIndex, 0) & "" <> "" Then
                 gpDbLoanExport(0)
             Else
                 MsgBox("No records to export.", MsgBoxStyle.OKOnly, gvMsgHeader)

@@ -214,16 +214,32 @@ Public Class MainTests
     End Sub
 
     <Fact>
-    Public Sub ExpiredTrialClosesUnlessRegistered()
-        gvDemoTimeLimit = 0
-        Try
-            ' Any answer but Yes closes the form in its Load; Mono's Show then fails on the closed form.
-            Record.Exception(Function() StartMain())
-            Assert.StartsWith("Trial period has expired.", Boxes.Shown.Last())
+    Public Sub ExpiredTrialEndsTheProgramQuietlyUnlessRegistered()
+        StartMain()
+        CloseMain()
+        Dim MySettings As String = Folder & "settings"
+        For Each MyAnswers As Object() In {New Object() {DialogResult.No}, New Object() {DialogResult.Yes, "ABC-123"}}
+            Directory.SetLastWriteTime(MySettings, Now.AddDays(-40))
+            Boxes.Start(MyAnswers)
+            frmMain.Main()
+            Assert.StartsWith("Trial period has expired.", Boxes.Shown(0))
             Assert.Empty(Application.OpenForms.OfType(Of frmMain)())
-        Finally
-            gvDemoTimeLimit = 30
-        End Try
+            Assert.True(gvDemoVersion)
+            Assert.True(Directory.GetLastWriteTime(MySettings) < Now.AddDays(-39))
+        Next
+        Assert.Equal("Incorrect registration code", Boxes.Shown.Last())
+    End Sub
+
+    <Fact>
+    Public Sub EmptyListsHaveNoRecordsToExportAndTapsDoNothing()
+        Dim MyForm As frmMain = StartMain()
+        For Each MyButton As Button In {MyForm.btnEnquire_Export, MyForm.btnView_Export, MyForm.bntGrid_Export}
+            Boxes.Start()
+            MyButton.PerformClick()
+            Assert.Equal({"No records to export."}, Boxes.Shown)
+        Next
+        Tap(MyForm.dgdEnquire)
+        Tap(MyForm.dgdLoan)
     End Sub
 
     <Fact>

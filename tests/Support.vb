@@ -69,11 +69,7 @@ Public Module Program
     ''' settings and no database. The closed form's grids let go of the shared tables first.
     ''' </summary>
     Public Function StartMain(Optional ByVal MyFirstStart As Boolean = True) As frmMain
-        If LastMain IsNot Nothing AndAlso Not LastMain.IsDisposed Then
-            LastMain.dgdEnquire.DataSource = Nothing
-            LastMain.dgdLoan.DataSource = Nothing
-            LastMain.Close()
-        End If
+        CloseMain()
         If MyFirstStart Then
             If Directory.Exists(Folder & "settings") Then Directory.Delete(Folder & "settings", True)
             For Each MyFile As String In Directory.GetFiles(Folder, "*.sdf")
@@ -85,6 +81,14 @@ Public Module Program
         LastMain.Show()
         Return LastMain
     End Function
+
+    Public Sub CloseMain()
+        If LastMain IsNot Nothing AndAlso Not LastMain.IsDisposed Then
+            LastMain.dgdEnquire.DataSource = Nothing
+            LastMain.dgdLoan.DataSource = Nothing
+            LastMain.Close()
+        End If
+    End Sub
 
     Public Sub AddRecord(ByVal MyTitle As String, ByVal MyCategory As String, ByVal MyYear As Integer, ByVal MyCost As Double, ByVal MyNominations As Integer)
         pUpdateDbDetails("Insert", MyTitle, "Director " & MyTitle, "", "", 1, fRetrieveId("tCategory", "iCategoryId", MyCategory, "iDescription"), 1, "", "", 0, MyNominations, MyCost, 0, MyYear, 0, "", "", "", "", 0)
