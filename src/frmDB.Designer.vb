@@ -118,6 +118,7 @@ Partial Public Class frmDB
         'frmDB
         '
         Me.ClientSize = New System.Drawing.Size(240, 204)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular)
         Me.Controls.Add(Me.pnlDB)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -161,6 +161,7 @@ Partial Public Class frmGen
         'frmGen
         '
         Me.ClientSize = New System.Drawing.Size(240, 276)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular)
         Me.Controls.Add(Me.pnlGen)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -294,6 +294,7 @@ Partial Public Class frmImport
         'frmImport
         '
         Me.ClientSize = New System.Drawing.Size(240, 279)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular)
         Me.Controls.Add(Me.pnlInOut)
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -967,6 +967,7 @@ Partial Public Class frmMain
         Me.Controls.Add(Me.pnlLoan)
         Me.Controls.Add(Me.tbrMain)
         Me.ClientSize = New System.Drawing.Size(240, 300)
+        Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Regular)
         Me.Menu = Me.mmuMain
         Me.Text = "Selnorex Movies"
     End Sub
