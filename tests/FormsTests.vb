@@ -6,12 +6,19 @@ Public Class FormsTests
     Private Const Fields As String = ",Director,Producer,Actors,{0},Studio,Stereo,PG,{1},120,10.5,20,Awards,1,Nominations,2,Remarks,Search,image.png"
 
     ''' <summary>
-    ''' Writes an import file beside the tests and returns its path.
+    ''' Starts the program and opens frmImport on an import file of these lines, written beside the
+    ''' tests, with "," as the separator.
     ''' </summary>
-    Private Function ImportFile(ByVal ParamArray MyLines() As String) As String
+    Private Function StartImport(ByVal ParamArray MyLines() As String) As frmImport
+        StartMain()
         Dim MyPath As String = Folder & "import.txt"
         File.WriteAllLines(MyPath, MyLines)
-        Return MyPath
+        Dim MyForm As New frmImport
+        MyForm.Show()
+        MyForm.txtInOut_Path.Text = MyPath
+        MyForm.cboInOut_Seperator.Text = ","
+        Boxes.Start()
+        Return MyForm
     End Function
 
     ''' <summary>
@@ -155,12 +162,7 @@ Public Class FormsTests
 
     <Fact>
     Public Sub ImportTestReadsTheLinesAndWritesNothing()
-        StartMain()
-        Dim MyForm As New frmImport
-        MyForm.Show()
-        MyForm.txtInOut_Path.Text = ImportFile("One" & String.Format(Fields, "Comedy", 1995), "Two" & String.Format(Fields, "Drama", 2001))
-        MyForm.cboInOut_Seperator.Text = ","
-        Boxes.Start()
+        Dim MyForm As frmImport = StartImport("One" & String.Format(Fields, "Comedy", 1995), "Two" & String.Format(Fields, "Drama", 2001))
         MyForm.btnInOut_Test.PerformClick()
         Assert.Equal({"Test Importation completed successfully!" & Chr(13) & "Lines processed:2"}, Boxes.Shown)
         Assert.Equal(0, CInt(Scalar("Select Count(*) from tRecords")))
@@ -169,12 +171,7 @@ Public Class FormsTests
 
     <Fact>
     Public Sub ImportAddsRecordsAndLooksUpCategories()
-        StartMain()
-        Dim MyForm As New frmImport
-        MyForm.Show()
-        MyForm.txtInOut_Path.Text = ImportFile("One" & String.Format(Fields, "Comedy", 1995), "Two" & String.Format(Fields, "Unknown", 2001))
-        MyForm.cboInOut_Seperator.Text = ","
-        Boxes.Start()
+        Dim MyForm As frmImport = StartImport("One" & String.Format(Fields, "Comedy", 1995), "Two" & String.Format(Fields, "Unknown", 2001))
         MyForm.btnInOut_Act.PerformClick()
         Assert.Equal({"Importation completed successfully!" & Chr(13) & "Records imported:2"}, Boxes.Shown)
         Assert.Equal(2, CInt(Scalar("Select Count(*) from tRecords")))
@@ -187,12 +184,7 @@ Public Class FormsTests
 
     <Fact>
     Public Sub ImportReportsTheLineWithTooFewFields()
-        StartMain()
-        Dim MyForm As New frmImport
-        MyForm.Show()
-        MyForm.txtInOut_Path.Text = ImportFile("One" & String.Format(Fields, "Comedy", 1995), "Two,Director,Producer")
-        MyForm.cboInOut_Seperator.Text = ","
-        Boxes.Start()
+        Dim MyForm As frmImport = StartImport("One" & String.Format(Fields, "Comedy", 1995), "Two,Director,Producer")
         MyForm.btnInOut_Act.PerformClick()
         Assert.Single(Boxes.Shown)
         Assert.Contains("Check format, sequence and number of fields.", Boxes.Shown(0))
