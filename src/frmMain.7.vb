@@ -201,7 +201,7 @@ Partial Public Class frmMain
         intCtr = MsgBox("Ok to delete this record?", MsgBoxStyle.YesNo, gvMsgHeader)
         If intCtr = MsgBoxResult.Yes Then
             ' -1 is passed when the grid has no current row.
-            If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) <> "" Then
+            If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) & "" <> "" Then
                 I = dgdEnquire.CurrentRowIndex
             Else
                 I = -1

@@ -142,6 +142,19 @@ Public Class MainTests
         MyForm.btnInput_Delete.PerformClick()
         Assert.Equal(0L, Scalar("Select Count(*) from tRecords Where iTitle='Alien'"))
         Assert.Equal(2, dtRecords.Rows.Count)
+
+        ' With an empty list the shown record is deleted from the database alone.
+        MyForm.dgdEnquire.CurrentRowIndex = 0
+        Tap(MyForm.dgdEnquire)
+        MyForm.cboSearch_Fields1.SelectedItem = "Title"
+        MyForm.txtSearch_Text1.Text = "Zebra"
+        MyForm.btnSearch_Search.PerformClick()
+        Assert.Equal("0", MyForm.lblSearch_Found.Text)
+        Boxes.Start(DialogResult.Yes)
+        MyForm.btnInput_Delete.PerformClick()
+        Assert.Equal({"Ok to delete this record?", "Record deleted!"}, Boxes.Shown)
+        Assert.Equal(0L, Scalar("Select Count(*) from tRecords Where iTitle='Brazil'"))
+        Assert.Equal(1L, Scalar("Select Count(*) from tRecords"))
     End Sub
 
     <Fact>
