@@ -64,7 +64,7 @@ Module DatabaseText
     ByRef MyText As System.Windows.Forms.TextBox)
 
         Dim DbFileSize As New System.IO.FileInfo(gvCurrentDatabase)
-        MySize.Text = CType(DbFileSize.Length / 1026, Integer) & "K"
+        MySize.Text = CType(DbFileSize.Length / 1024, Integer) & "K"
 
         MyText.Text = gvCurrentDatabase
 
@@ -536,11 +536,12 @@ Module DatabaseText
             ' nothing is written.
             Connection.Open()
         End If
+        Dim objStreamReader As StreamReader = Nothing
         Try
 
 
             Dim MyPath As String = iPath
-            Dim objStreamReader As New StreamReader(MyPath)
+            objStreamReader = New StreamReader(MyPath)
 
             KeepReading = True
             Cursor.ShowWaitCursor(True)
@@ -550,8 +551,9 @@ Module DatabaseText
                 ' "Line No".
                 mCounter += 1
                 Line = objStreamReader.ReadLine()
-                ' A blank line ends the import, even if more lines follow it.
+                ' A blank line ends the import, even if more lines follow it, and is not counted.
                 If Line = "" Then
+                    mCounter -= 1
                     KeepReading = False
                 Else
                     '*****************
@@ -790,6 +792,7 @@ Module DatabaseText
             Cursor.ShowWaitCursor(False)
             MsgBox("An error has been encountered. " & Chr(13) & " Check format, sequence and number of fields. " & Chr(13) & " Line No:" & mCounter, 0, gvMsgHeader)
         Finally
+            If Not objStreamReader Is Nothing Then objStreamReader.Close()
             ' The connection is closed only outside test mode, because that is the only case in
             ' which it was opened.
             If Not iTestFlag Then
@@ -950,8 +953,12 @@ Module DatabaseText
             MsgBox(syntax, 0, gvMsgHeader)
             Return True
         Catch compactException As SqlCeException
+            Cursor.ShowWaitCursor(False)
+            MsgBox(compactException.Message, 0, gvMsgHeader)
             Return False
         Catch eException As Exception
+            Cursor.ShowWaitCursor(False)
+            MsgBox(eException.Message, 0, gvMsgHeader)
             Return False
         Finally
             Engine.Dispose()
@@ -1570,7 +1577,7 @@ Module DatabaseText
             Oproot_History.Parameters("iDateOut").Value = MyDateOut
             ' iLoanDays counts both the day out and the day back. Out on the 1st and back on the
             ' 3rd gives DateDiff 2 plus 1, so 3. A same-day return gives 1.
-            Oproot_History.Parameters("iLoanDays").Value = DateDiff(DateInterval.Day, MyDateOut, MyDateIn) + 1
+            Oproot_History.Parameters("iLoanDays").Value = DateDiff(DateInterval.Day, MyDateOut.Date, MyDateIn.Date) + 1
             Oproot_History.Prepare()
             Oproot_History.ExecuteNonQuery()
 
@@ -1786,10 +1793,10 @@ Module DatabaseText
             For MyCounter = 0 To 10
                 gvReport1(1, MyCounter) = 0 'Count
                 gvReport1(2, MyCounter) = 0 'Avg
+                gvReport2(MyCounter) = ""
             Next
             ' Slots 1 to 10 take at most ten groups, in description order. Slot 0 is reset but
-            ' never filled. gvReport2 is not reset, so labels from an earlier run remain beyond
-            ' the groups read now.
+            ' never filled.
             MyCounter = 0
 
             While rdr.Read() And MyCounter < 10
@@ -1845,8 +1852,7 @@ Module DatabaseText
                     currentLine = "Selnorex Movies Statistic Report"
                     myStreamWriter.WriteLine(currentLine)
                     ' Rows are labelled A to J for slots 1 to 10. All ten lines are written even
-                    ' when fewer groups were read, carrying zeros and whatever labels the slots
-                    ' hold.
+                    ' when fewer groups were read, carrying zeros and empty labels.
                     myLetters = "ABCDEFGHIJ"
                     mySub = 1
                     Do

@@ -343,7 +343,7 @@ Partial Public Class frmMain
                         ' DateDiff counts days from the due date to today. A loan due
                         ' yesterday gives 1 and is overdue. A loan due today gives 0 and is
                         ' not.
-                        If DateDiff(DateInterval.Day, dtpDateIn.Value, Today) > 0 Then
+                        If DateDiff(DateInterval.Day, dtpDateIn.Value.Date, Today) > 0 Then
                             lblLoan_Overdue.Visible = True
                         Else
                             lblLoan_Overdue.Visible = False
@@ -387,6 +387,7 @@ Partial Public Class frmMain
                 pnlDetails_Main.Enabled = False
                 pnlDetails_Other.Enabled = False
                 pnlDetails_image.Enabled = False
+                pnlDetails_awards.Enabled = False
                 tclDetails.BringToFront()
             Case "Post"
                 pnlDetails_Main.BackColor = Color.FromArgb(148, 214, 255)
@@ -396,6 +397,7 @@ Partial Public Class frmMain
                 pnlDetails_Main.Enabled = False
                 pnlDetails_Other.Enabled = False
                 pnlDetails_image.Enabled = False
+                pnlDetails_awards.Enabled = False
                 tclDetails.BringToFront()
         End Select
     End Sub
@@ -501,7 +503,7 @@ Partial Public Class frmMain
             Dim strRecord As Integer = CInt(txtLoan_RecordId.Text)
             pLoadLoanDetails(strRecord, dtpDateOut, dtpDateIn, txtLoan_ToWhom, txtLoan_Status)
             If txtLoan_Status.Text = "Loaned Out" Then
-                If DateDiff(DateInterval.Day, dtpDateIn.Value, Today) > 0 Then
+                If DateDiff(DateInterval.Day, dtpDateIn.Value.Date, Today) > 0 Then
                     lblLoan_Overdue.Visible = True
                 Else
                     lblLoan_Overdue.Visible = False

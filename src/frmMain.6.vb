@@ -22,6 +22,7 @@ Partial Public Class frmMain
         btnMaint_Cancel.Enabled = False
         ' Browse clears the description, so Edit and Delete need a fresh selection from the list.
         txtMaint.Text = ""
+        lbxMaint.SelectedIndex = -1
         txtMaint.ReadOnly = True
         cboMaint.Enabled = True
         lbxMaint.Enabled = True
@@ -150,6 +151,7 @@ Partial Public Class frmMain
                 Case "tSound"
                     pLoadDBMaintenance("tSound", lbxMaint, cboDetails_Sound)
             End Select
+            gvInputMode = "Browse"
             MaintButtonBrowse()
         End If
     End Sub

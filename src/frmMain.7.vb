@@ -390,6 +390,7 @@ Partial Public Class frmMain
     Private Sub SetImage(ByVal FileToDisplay As String)
         Try
             Dim objImage As New Bitmap(FileToDisplay)
+            If Not pbxDetails_Image.Image Is Nothing Then pbxDetails_Image.Image.Dispose()
             pbxDetails_Image.Image = objImage
         Catch
             If Not pbxDetails_Image.Image Is Nothing Then
@@ -460,7 +461,7 @@ Partial Public Class frmMain
             txtLoan_Status.Text = "Loaned Out"
             ' Overdue once the due date is before today. For example, due yesterday gives 1 and
             ' shows the warning, while due today gives 0 and hides it.
-            If DateDiff(DateInterval.Day, dtpDateIn.Value, Today) > 0 Then
+            If DateDiff(DateInterval.Day, dtpDateIn.Value.Date, Today) > 0 Then
                 lblLoan_Overdue.Visible = True
             Else
                 lblLoan_Overdue.Visible = False

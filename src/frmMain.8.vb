@@ -205,7 +205,7 @@ Partial Public Class frmMain
 
         ' Overdue only when the due date is strictly before today. Due yesterday gives 1 and shows
         ' the label. Due today gives 0 and hides it.
-        If DateDiff(DateInterval.Day, dtpDateIn.Value, Today) > 0 Then
+        If DateDiff(DateInterval.Day, dtpDateIn.Value.Date, Today) > 0 Then
             lblLoan_Overdue.Visible = True
         Else
             lblLoan_Overdue.Visible = False

@@ -37,7 +37,7 @@ Public Class FormsTests
         Dim MyForm As New frmDB
         MyForm.Show()
         Assert.Equal("3", MyForm.lblDB_Records.Text)
-        Assert.Equal(CInt(New FileInfo(gvCurrentDatabase).Length / 1026) & "K", MyForm.lblDB_Size.Text)
+        Assert.Equal(CInt(New FileInfo(gvCurrentDatabase).Length / 1024) & "K", MyForm.lblDB_Size.Text)
         Assert.Equal(gvCurrentDatabase, MyForm.txtDB_Path.Text)
         MyForm.Close()
     End Sub
