@@ -1122,11 +1122,12 @@ Module DatabaseText
         Try
             Connection.Open()
             Oproot_jetCommand.ExecuteNonQuery()
-            ' MyRowIndex must be the dtRecords position of the same record. The database row is
-            ' deleted first, and -1 skips the in-memory removal.
+            ' The database row is deleted first. The in-memory row is found by record id, as the
+            ' list may be sorted or hold another search, and -1 skips the in-memory removal.
             If MyRowIndex > -1 Then
-                Dim MyRecord As DataRow = dtRecords.Rows(MyRowIndex)
-                dtRecords.Rows.Remove(MyRecord)
+                For Each MyRecord As DataRow In dtRecords.Select("iRecordId=" & MyRecordId)
+                    dtRecords.Rows.Remove(MyRecord)
+                Next
             End If
             MsgBox("Record deleted!", 0, gvMsgHeader)
             Return True
@@ -1801,13 +1802,13 @@ Module DatabaseText
 
             While rdr.Read() And MyCounter < 10
                 MyCounter += 1
-                ' CInt rounds half to even, so 7.5 becomes 8 and 6.5 becomes 6, and a DBNull
+                ' CLng rounds half to even, so 7.5 becomes 8 and 6.5 becomes 6, and a DBNull
                 ' aggregate throws into the general handler. With a single aggregate, the value
                 ' lands in row 1 whether MyCal1 or MyCal2 supplied it.
-                gvReport1(1, MyCounter) = CInt(rdr.GetValue(0))
+                gvReport1(1, MyCounter) = CLng(rdr.GetValue(0))
                 If MyCal1 <> "" And MyCal2 <> "" Then
                     ' When both aggregates are selected, the description moves to column 2.
-                    gvReport1(2, MyCounter) = CInt(rdr.GetValue(1))
+                    gvReport1(2, MyCounter) = CLng(rdr.GetValue(1))
                     gvReport2(MyCounter) = rdr.GetValue(2)
                 Else
                     gvReport2(MyCounter) = rdr.GetValue(1)

@@ -46,7 +46,7 @@ Module Declarations
     Public gvField() As String = {"Title", "Category", "Sound", "Rate", "Year", "Play", "Cost", "Earnings", "AwardsNo", "NominationsNo", "Director", "Producer", "Released"}
     Public gvType() As Short = {1, 5, 5, 5, 2, 2, 2, 2, 2, 2, 1, 1, 1}
     Public gvDBTable As String = "tRecords"
-    Public gvReport1(2, 10) As Integer
+    Public gvReport1(2, 10) As Long
     Public gvReport2(10) As String
 
     Public dsMovies As New DataSet

@@ -207,6 +207,7 @@ Partial Public Class frmMain
                 I = -1
             End If
             If pDBDeleteRecord(gvRecordId, I) = True Then
+                lblSearch_Found.Text = CStr(dtRecords.DefaultView.Count)
                 Call SetBrowse()
             End If
         End If

@@ -108,7 +108,7 @@ Public Class FormsTests
     Public Sub ReportCountsAndAveragesByCategory()
         StartMain()
         AddSamples()
-        AddRecord("D1", "Drama", 1992, 5, 0)
+        AddRecord("D1", "Drama", 1992, 3000000000.0, 0)
         Dim MyForm As New frmGen
         MyForm.Show()
         MyForm.cboGen_Cal1.SelectedIndex = MyForm.cboGen_Cal1.Items.IndexOf("Count")
@@ -119,7 +119,7 @@ Public Class FormsTests
         MyForm.btnGen_Run.PerformClick()
         Dim MyRows = MyForm.lvwGen.Items.Cast(Of ListViewItem)().Select(Function(r) String.Join("|", r.SubItems.Cast(Of ListViewItem.ListViewSubItem)().Select(Function(s) s.Text))).ToList()
         Assert.Equal(10, MyRows.Count)
-        Assert.Equal({"A|Action|2|16", "B|Comedy|1|7", "C|Drama|1|5"}, MyRows.Take(3))
+        Assert.Equal({"A|Action|2|16", "B|Comedy|1|7", "C|Drama|1|3000000000"}, MyRows.Take(3))
         MyForm.Close()
     End Sub
 

@@ -142,6 +142,17 @@ Public Class MainTests
         MyForm.btnInput_Delete.PerformClick()
         Assert.Equal(0L, Scalar("Select Count(*) from tRecords Where iTitle='Alien'"))
         Assert.Equal(2, dtRecords.Rows.Count)
+        MyForm.btnView_End.PerformClick()
+        Assert.Equal("Cabaret", MyForm.txtDetails_Title.Text)
+
+        ' The shown record leaves the list only if the list holds it.
+        MyForm.cboSearch_Fields1.SelectedItem = "Title"
+        MyForm.txtSearch_Text1.Text = "Brazil"
+        MyForm.btnSearch_Search.PerformClick()
+        Boxes.Start(DialogResult.Yes)
+        MyForm.btnInput_Delete.PerformClick()
+        Assert.Equal(0L, Scalar("Select Count(*) from tRecords Where iTitle='Cabaret'"))
+        Assert.Equal("Brazil", dtRecords.Rows(0)("iTitle"))
 
         ' With an empty list the shown record is deleted from the database alone.
         MyForm.dgdEnquire.CurrentRowIndex = 0
@@ -154,7 +165,7 @@ Public Class MainTests
         MyForm.btnInput_Delete.PerformClick()
         Assert.Equal({"Ok to delete this record?", "Record deleted!"}, Boxes.Shown)
         Assert.Equal(0L, Scalar("Select Count(*) from tRecords Where iTitle='Brazil'"))
-        Assert.Equal(1L, Scalar("Select Count(*) from tRecords"))
+        Assert.Equal(0L, Scalar("Select Count(*) from tRecords"))
     End Sub
 
     <Fact>
