@@ -1,6 +1,5 @@
 Imports System.Windows.Forms.DataGrid
 Imports brarorix.modUtility
-Imports brarorix.modGlobals
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form

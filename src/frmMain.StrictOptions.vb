@@ -1,7 +1,6 @@
 Option Strict On
 Option Explicit On 
 
-Imports brarorix.mm.common
 Imports System.Data.SqlServerCe
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
