@@ -12,7 +12,7 @@ Public Class frmImport
 
 #Region "   v  * * * * Form Load and Unload * * * *  v"
 
-    Private Sub frmSearch_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmImport_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Import / Export Tab
         btnInOut_Act.Text = "Import"
         btnInOut_File.Text = "Open File"

@@ -8,17 +8,17 @@ Partial Public Class frmMain
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmMain))
         Me.mmuMain = New System.Windows.Forms.MainMenu
         Me.mitFile = New System.Windows.Forms.MenuItem
-        Me.MenuItem1 = New System.Windows.Forms.MenuItem
+        Me.mitAbout = New System.Windows.Forms.MenuItem
         Me.MenuItem7 = New System.Windows.Forms.MenuItem
-        Me.MenuItem6 = New System.Windows.Forms.MenuItem
+        Me.mitDatabase = New System.Windows.Forms.MenuItem
         Me.MenuItem5 = New System.Windows.Forms.MenuItem
         Me.mitImport = New System.Windows.Forms.MenuItem
         Me.MenuItem9 = New System.Windows.Forms.MenuItem
         Me.mitExit = New System.Windows.Forms.MenuItem
         Me.mitAction = New System.Windows.Forms.MenuItem
-        Me.MenuItem12 = New System.Windows.Forms.MenuItem
+        Me.mitReport = New System.Windows.Forms.MenuItem
         Me.MenuItem13 = New System.Windows.Forms.MenuItem
-        Me.MenuItem10 = New System.Windows.Forms.MenuItem
+        Me.mitLoan = New System.Windows.Forms.MenuItem
         Me.mitLoan_Postings = New System.Windows.Forms.MenuItem
         Me.mitLoan_Enquire = New System.Windows.Forms.MenuItem
         Me.MenuItem11 = New System.Windows.Forms.MenuItem
@@ -27,8 +27,8 @@ Partial Public Class frmMain
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
         Me.mitSearch = New System.Windows.Forms.MenuItem
         Me.MenuItem3 = New System.Windows.Forms.MenuItem
-        Me.MenuItem4 = New System.Windows.Forms.MenuItem
-        Me.MenuItem8 = New System.Windows.Forms.MenuItem
+        Me.mitPostings = New System.Windows.Forms.MenuItem
+        Me.mitMaintenance = New System.Windows.Forms.MenuItem
         Me.tbrMain = New System.Windows.Forms.ToolBar
         Me.tbbSearch = New System.Windows.Forms.ToolBarButton
         Me.tbbEnquire = New System.Windows.Forms.ToolBarButton
@@ -192,38 +192,38 @@ Partial Public Class frmMain
         Me.Label30 = New System.Windows.Forms.Label
         Me.mmuMain.MenuItems.Add(Me.mitFile)
         Me.mmuMain.MenuItems.Add(Me.mitAction)
-        Me.mitFile.MenuItems.Add(Me.MenuItem1)
+        Me.mitFile.MenuItems.Add(Me.mitAbout)
         Me.mitFile.MenuItems.Add(Me.MenuItem7)
-        Me.mitFile.MenuItems.Add(Me.MenuItem6)
+        Me.mitFile.MenuItems.Add(Me.mitDatabase)
         Me.mitFile.MenuItems.Add(Me.MenuItem5)
         Me.mitFile.MenuItems.Add(Me.mitImport)
         Me.mitFile.MenuItems.Add(Me.MenuItem9)
         Me.mitFile.MenuItems.Add(Me.mitExit)
         Me.mitFile.Text = "System"
-        Me.MenuItem1.Text = "About"
+        Me.mitAbout.Text = "About"
         Me.MenuItem7.Text = "-"
-        Me.MenuItem6.Text = "Database Options"
+        Me.mitDatabase.Text = "Database Options"
         Me.MenuItem5.Text = "-"
         Me.mitImport.Text = "Import"
         Me.MenuItem9.Text = "-"
         Me.mitExit.Text = "Exit"
-        Me.mitAction.MenuItems.Add(Me.MenuItem12)
+        Me.mitAction.MenuItems.Add(Me.mitReport)
         Me.mitAction.MenuItems.Add(Me.MenuItem13)
-        Me.mitAction.MenuItems.Add(Me.MenuItem10)
+        Me.mitAction.MenuItems.Add(Me.mitLoan)
         Me.mitAction.MenuItems.Add(Me.MenuItem11)
         Me.mitAction.MenuItems.Add(Me.mitView)
         Me.mitAction.MenuItems.Add(Me.mitEnquire)
         Me.mitAction.MenuItems.Add(Me.MenuItem2)
         Me.mitAction.MenuItems.Add(Me.mitSearch)
         Me.mitAction.MenuItems.Add(Me.MenuItem3)
-        Me.mitAction.MenuItems.Add(Me.MenuItem4)
-        Me.mitAction.MenuItems.Add(Me.MenuItem8)
+        Me.mitAction.MenuItems.Add(Me.mitPostings)
+        Me.mitAction.MenuItems.Add(Me.mitMaintenance)
         Me.mitAction.Text = "Action"
-        Me.MenuItem12.Text = "Report Generator"
+        Me.mitReport.Text = "Report Generator"
         Me.MenuItem13.Text = "-"
-        Me.MenuItem10.MenuItems.Add(Me.mitLoan_Postings)
-        Me.MenuItem10.MenuItems.Add(Me.mitLoan_Enquire)
-        Me.MenuItem10.Text = "Loan"
+        Me.mitLoan.MenuItems.Add(Me.mitLoan_Postings)
+        Me.mitLoan.MenuItems.Add(Me.mitLoan_Enquire)
+        Me.mitLoan.Text = "Loan"
         Me.mitLoan_Postings.Text = "Postings"
         Me.mitLoan_Enquire.Text = "Enquiries"
         Me.MenuItem11.Text = "-"
@@ -232,8 +232,8 @@ Partial Public Class frmMain
         Me.MenuItem2.Text = "-"
         Me.mitSearch.Text = "Search"
         Me.MenuItem3.Text = "-"
-        Me.MenuItem4.Text = "Postings"
-        Me.MenuItem8.Text = "Maintenance"
+        Me.mitPostings.Text = "Postings"
+        Me.mitMaintenance.Text = "Maintenance"
         Me.tbrMain.Buttons.Add(Me.tbbSearch)
         Me.tbrMain.Buttons.Add(Me.tbbEnquire)
         Me.tbrMain.Buttons.Add(Me.tbbView)

@@ -336,8 +336,8 @@ Partial Public Class frmMain
                     ' Adding or reordering a column makes this read a different field, and
                     ' CInt then fails.
                     txtLoan_RecordId.Text = dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 19)
-                    Dim strRecord As Integer = CInt(txtLoan_RecordId.Text)
-                    pLoadLoanDetails(strRecord, dtpDateOut, dtpDateIn, txtLoan_ToWhom, txtLoan_Status)
+                    Dim intRecordId As Integer = CInt(txtLoan_RecordId.Text)
+                    pLoadLoanDetails(intRecordId, dtpDateOut, dtpDateIn, txtLoan_ToWhom, txtLoan_Status)
                     'Check if over date
                     If txtLoan_Status.Text = "Loaned Out" Then
                         ' DateDiff counts days from the due date to today. A loan due
@@ -362,7 +362,7 @@ Partial Public Class frmMain
                 ShowPanel(pnlLoan)
             Case 7 ' Loan Enquiry
                 ShowPanel(pnlGrid)
-            Case 8 'General Settings
+            Case 8 'Report Generator
                 frmGen = New frmGen
                 frmGen.Show()
             Case 9 'Main
@@ -459,25 +459,25 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Unlike toolbar case 3, this always resets to browse, even in the middle of an edit.
     ''' </summary>
-    Private Sub MenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click
+    Private Sub mitPostings_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mitPostings.Click
         EnqButtonBrowse()
         gvInputMode = "Browse"
         ShowPanel(pnlPost)
         ShowToolBar("Main")
     End Sub
 
-    Private Sub MenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem1.Click
+    Private Sub mitAbout_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mitAbout.Click
         ShowPanel(pnlAbout)
         ShowToolBar("Main")
     End Sub
 
-    Private Sub MenuItem6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem6.Click
+    Private Sub mitDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mitDatabase.Click
         ClearSearch()
-        Dim frmEnquire As New frmDB
-        frmEnquire.Show()
+        Dim frmDatabase As New frmDB
+        frmDatabase.Show()
     End Sub
 
-    Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
+    Private Sub mitMaintenance_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mitMaintenance.Click
         ' Unlike toolbar case 5, this does not clear the view details when leaving an edit.
         cboMaint.SelectedIndex = 0
         gvInputMode = "Browse"
@@ -500,8 +500,8 @@ Partial Public Class frmMain
             txtLoan_Title.Text = dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0)
             txtLoan_Owner.Text = dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 1)
             txtLoan_RecordId.Text = dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 19)
-            Dim strRecord As Integer = CInt(txtLoan_RecordId.Text)
-            pLoadLoanDetails(strRecord, dtpDateOut, dtpDateIn, txtLoan_ToWhom, txtLoan_Status)
+            Dim intRecordId As Integer = CInt(txtLoan_RecordId.Text)
+            pLoadLoanDetails(intRecordId, dtpDateOut, dtpDateIn, txtLoan_ToWhom, txtLoan_Status)
             If txtLoan_Status.Text = "Loaned Out" Then
                 If DateDiff(DateInterval.Day, dtpDateIn.Value.Date, Today) > 0 Then
                     lblLoan_Overdue.Visible = True

@@ -57,6 +57,6 @@ Partial Public Class frmMain
     Friend WithEvents mitpop_Duplicate As System.Windows.Forms.MenuItem
     Friend WithEvents mitPop_Delete As System.Windows.Forms.MenuItem
     Friend WithEvents mitPop_Edit As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem10 As System.Windows.Forms.MenuItem
+    Friend WithEvents mitLoan As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem11 As System.Windows.Forms.MenuItem
 End Class

@@ -229,10 +229,10 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub MenuItem12_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click
+    Private Sub mitReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mitReport.Click
         ' A new form is made on each click and shown without blocking this one.
-        Dim frmloan As New frmGen
-        frmloan.Show()
+        Dim frmReport As New frmGen
+        frmReport.Show()
     End Sub
 
 #End Region

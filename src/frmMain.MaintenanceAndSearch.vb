@@ -157,7 +157,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnMaint_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMaint_Delete.Click
-        Dim gvInputId As String
+        Dim strIdField As String
         ' "<NA>" is the default lookup row and may not be deleted.
         If txtMaint.Text = "<NA>" Then
             MsgBox("Cannot delete default record.", MsgBoxStyle.OkOnly, gvMsgHeader)
@@ -165,15 +165,15 @@ Partial Public Class frmMain
             MsgBox("Please select a description to delete.", MsgBoxStyle.OkOnly, gvMsgHeader)
         Else
             If gvInputTable = "tCategory" Then
-                gvInputId = "iCategoryId"
+                strIdField = "iCategoryId"
             ElseIf gvInputTable = "tRate" Then
-                gvInputId = "iRateId"
+                strIdField = "iRateId"
             ElseIf gvInputTable = "tSound" Then
-                gvInputId = "iSoundId"
+                strIdField = "iSoundId"
             End If
             ' Lists are reloaded only when the delete succeeds, but the buttons return to browse
             ' state either way.
-            If gfDBDeleteMaintRecord(gvCurrentId, gvInputTable, gvInputId) Then
+            If gfDBDeleteMaintRecord(gvCurrentId, gvInputTable, strIdField) Then
                 Select Case gvInputTable
                     Case "tCategory"
                         pLoadDBMaintenance("tCategory", lbxMaint, cboDetails_Category)

@@ -13,11 +13,11 @@ Partial Public Class frmMain
     ''' matches, rsMovies(0) throws and the general handler below shows the message.
     ''' </summary>
     Private Sub PopulateView(ByVal MyRecordid As Integer)
-        Dim gvSearchstr As String : Dim rsMovies() As DataRow
-        gvSearchstr = "iRecordId=" & MyRecordid
+        Dim strSearch As String : Dim rsMovies() As DataRow
+        strSearch = "iRecordId=" & MyRecordid
 
         Try
-            rsMovies = dtRecords.Select(gvSearchstr)
+            rsMovies = dtRecords.Select(strSearch)
 
             txtDetails_Title.Text = CStr(rsMovies(0).Item("iTitle"))
             txtDetails_Director.Text = CStr(rsMovies(0).Item("iDirector"))
@@ -213,8 +213,8 @@ Partial Public Class frmMain
         End If
     End Sub
     Private Sub btnInput_Update_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnInput_Update.Click
-        Dim gvYear, gvPlay As Integer
-        Dim gvCost, gvEarnings As Double
+        Dim intYear, intPlay As Integer
+        Dim dblCost, dblEarnings As Double
         If txtDetails_Title.Text = "" Then
             MsgBox("Please enter title.", Nothing, gvMsgHeader)
             txtDetails_Title.Focus()
@@ -237,29 +237,29 @@ Partial Public Class frmMain
         End If
         ' A non-numeric or empty amount is saved as 0, not rejected.
         If IsNumeric(txtDetails_Cost.Text) Then
-            gvCost = CDbl(txtDetails_Cost.Text)
+            dblCost = CDbl(txtDetails_Cost.Text)
         Else
-            gvCost = 0
+            dblCost = 0
         End If
         If IsNumeric(txtDetails_Earnings.Text) Then
-            gvEarnings = CDbl(txtDetails_Earnings.Text)
+            dblEarnings = CDbl(txtDetails_Earnings.Text)
         Else
-            gvEarnings = 0
+            dblEarnings = 0
         End If
         If IsNumeric(txtDetails_Year.Text) Then
             ' The value goes through CDbl first so that text like "1999.6" is accepted. CInt then
             ' rounds it to 2000.
-            gvYear = CInt(CDbl(txtDetails_Year.Text))
+            intYear = CInt(CDbl(txtDetails_Year.Text))
         Else
-            gvYear = 0
+            intYear = 0
         End If
         If IsNumeric(txtDetails_Play.Text) Then
-            gvPlay = CInt(CDbl(txtDetails_Play.Text))
+            intPlay = CInt(CDbl(txtDetails_Play.Text))
         Else
-            gvPlay = 0
+            intPlay = 0
         End If
         ' gvRecordId comes from the last record shown; in "Insert" mode it is passed as well.
-        Call pUpdateDbDetails(gvInputMode, txtDetails_Title.Text, txtDetails_Director.Text, txtDetails_Producer.Text, txtDetails_Actors.Text, gvSoundId, gvCategoryid, gvRateId, txtDetails_Awards.Text, txtDetails_Nominations.Text, Convert.ToInt32(nudDetails_Awards.Value), Convert.ToInt32(nudDetails_Nominations.Value), gvCost, gvEarnings, gvYear, gvPlay, txtDetails_Remarks.Text, txtDetails_Released.Text, txtDetails_Search.Text, txtDetails_Path.Text, gvRecordId)
+        Call pUpdateDbDetails(gvInputMode, txtDetails_Title.Text, txtDetails_Director.Text, txtDetails_Producer.Text, txtDetails_Actors.Text, gvSoundId, gvCategoryid, gvRateId, txtDetails_Awards.Text, txtDetails_Nominations.Text, Convert.ToInt32(nudDetails_Awards.Value), Convert.ToInt32(nudDetails_Nominations.Value), dblCost, dblEarnings, intYear, intPlay, txtDetails_Remarks.Text, txtDetails_Released.Text, txtDetails_Search.Text, txtDetails_Path.Text, gvRecordId)
         Call SetBrowse()
     End Sub
 
@@ -436,7 +436,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub bntLoan_Out_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles bntLoan_Out.Click
-        Dim gvMsg As String
+        Dim strUpdateType As String
         If txtLoan_Title.Text = "" Then
             MsgBox("No details to update.", Nothing, gvMsgHeader)
             Exit Sub
@@ -454,11 +454,11 @@ Partial Public Class frmMain
         ' A title already marked "Loaned Out" updates its existing loan; any other status adds a
         ' new one.
         If txtLoan_Status.Text = "Loaned Out" Then
-            gvMsg = "Update"
+            strUpdateType = "Update"
         Else
-            gvMsg = "Insert"
+            strUpdateType = "Insert"
         End If
-        If fLoanUpdate(gvMsg, CInt(txtLoan_RecordId.Text), txtLoan_Title.Text, txtLoan_Owner.Text, dtpDateOut.Value, dtpDateIn.Value, txtLoan_ToWhom.Text) Then
+        If fLoanUpdate(strUpdateType, CInt(txtLoan_RecordId.Text), txtLoan_Title.Text, txtLoan_Owner.Text, dtpDateOut.Value, dtpDateIn.Value, txtLoan_ToWhom.Text) Then
             txtLoan_Status.Text = "Loaned Out"
             ' Overdue once the due date is before today. For example, due yesterday gives 1 and
             ' shows the warning, while due today gives 0 and hides it.

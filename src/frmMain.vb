@@ -30,7 +30,7 @@ Partial Public Class frmMain
     Friend WithEvents Label17 As System.Windows.Forms.Label
     Friend WithEvents tbbMaint As System.Windows.Forms.ToolBarButton
     Friend WithEvents PictureBox5 As System.Windows.Forms.PictureBox
-    Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+    Friend WithEvents mitMaintenance As System.Windows.Forms.MenuItem
     Friend WithEvents btnMaint_Cancel As System.Windows.Forms.Button
     Friend WithEvents btnMaint_Update As System.Windows.Forms.Button
     Friend WithEvents btnMaint_Edit As System.Windows.Forms.Button
@@ -62,9 +62,9 @@ Partial Public Class frmMain
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
     Friend WithEvents cboEnquire_Type As System.Windows.Forms.ComboBox
     Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
+    Friend WithEvents mitDatabase As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents mitPostings As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
     Friend WithEvents PictureBox4 As System.Windows.Forms.PictureBox
@@ -75,7 +75,7 @@ Partial Public Class frmMain
     Friend WithEvents tbbEnquire As System.Windows.Forms.ToolBarButton
     Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
     Friend WithEvents pnlView As System.Windows.Forms.Panel
-    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents mitAbout As System.Windows.Forms.MenuItem
     Friend WithEvents mitEnquire As System.Windows.Forms.MenuItem
     Friend WithEvents mitView As System.Windows.Forms.MenuItem
     Friend WithEvents mitSearch As System.Windows.Forms.MenuItem
@@ -87,7 +87,7 @@ Partial Public Class frmMain
     Friend WithEvents mitFile As System.Windows.Forms.MenuItem
     Friend WithEvents mmuMain As System.Windows.Forms.MainMenu
     Friend WithEvents MenuItem13 As System.Windows.Forms.MenuItem
-    Friend WithEvents MenuItem12 As System.Windows.Forms.MenuItem
+    Friend WithEvents mitReport As System.Windows.Forms.MenuItem
     Friend WithEvents mitLoan_Enquire As System.Windows.Forms.MenuItem
     Friend WithEvents mitLoan_Postings As System.Windows.Forms.MenuItem
     Friend WithEvents tbbReport As System.Windows.Forms.ToolBarButton

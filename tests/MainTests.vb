@@ -181,7 +181,7 @@ Public Class MainTests
     <Fact>
     Public Sub MaintenanceInsertsAndEditsDescriptions()
         Dim MyForm As frmMain = StartWithRecords()
-        MyForm.MenuItem8.PerformClick()
+        MyForm.mitMaintenance.PerformClick()
         MyForm.cboMaint.SelectedIndex = 1
         MyForm.btnMaint_Insert.PerformClick()
         MyForm.txtMaint.Text = "Noir"
@@ -199,7 +199,7 @@ Public Class MainTests
     <Fact>
     Public Sub MaintenanceKeepsDefaultUsedAndDuplicateDescriptions()
         Dim MyForm As frmMain = StartWithRecords()
-        MyForm.MenuItem8.PerformClick()
+        MyForm.mitMaintenance.PerformClick()
         MyForm.cboMaint.SelectedIndex = 1
         For Each MyDescription As String In {"<NA>", "Horror", "Western"}
             MyForm.lbxMaint.SelectedItem = MyDescription
