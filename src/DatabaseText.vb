@@ -106,13 +106,13 @@ Module DatabaseText
     End Sub
 
 
-    Public Function pLoadRdStats(ByVal MySQL As Integer) As String
+    Public Function pLoadRdStats(ByVal MyEnquiryType As Integer) As String
         Dim Result As String
         Dim OpRoot_Rec As System.Data.SqlServerCe.SqlCeCommand
         Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
         OpRoot_Rec = Connection.CreateCommand()
 
-        Select Case MySQL
+        Select Case MyEnquiryType
             Case 1
                 OpRoot_Rec.CommandText = "Select Max(iCost) from trecords"
             Case 2
@@ -128,8 +128,8 @@ Module DatabaseText
         Try
             Connection.Open()
             ' Aggregates over an empty table return DBNull, which cannot be assigned to a String.
-            ' That InvalidCastException returns "" without a message. A MySQL value outside 1 to 5
-            ' leaves the command text empty and also ends in "".
+            ' That InvalidCastException returns "" without a message. A MyEnquiryType value outside 1
+            ' to 5 leaves the command text empty and also ends in "".
             Result = OpRoot_Rec.ExecuteScalar()
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
@@ -209,12 +209,12 @@ Module DatabaseText
             OpRoot_Rec.Prepare()
             OpRoot_Rec.ExecuteNonQuery()
 
-            OpRoot_Rec.CommandText = pCreateTable1()
+            OpRoot_Rec.CommandText = pCreateTableLoan()
             OpRoot_Rec.ExecuteNonQuery()
             OpRoot_Rec.CommandText = "CREATE INDEX idxLoan_RecordId ON tLoan (iRecordId)"
             OpRoot_Rec.Prepare()
             OpRoot_Rec.ExecuteNonQuery()
-            OpRoot_Rec.CommandText = pCreateTable2()
+            OpRoot_Rec.CommandText = pCreateTableLoanHistory()
             OpRoot_Rec.ExecuteNonQuery()
             OpRoot_Rec.CommandText = "CREATE INDEX idxLoanHistroy_RecordId ON tLoanHistory (iRecordId)"
             OpRoot_Rec.Prepare()
@@ -490,13 +490,13 @@ Module DatabaseText
         Dim Line As String
         Dim Commands As SqlCeCommand
         Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
-        Dim Oproot_jetCommand As System.Data.SqlServerCe.SqlCeCommand
-        Dim Oproot_jetCommandC As System.Data.SqlServerCe.SqlCeCommand
-        Dim Oproot_jetCommandR As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Category As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Sound As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Rate As System.Data.SqlServerCe.SqlCeCommand
         Commands = Connection.CreateCommand
-        Oproot_jetCommand = Connection.CreateCommand
-        Oproot_jetCommandC = Connection.CreateCommand
-        Oproot_jetCommandR = Connection.CreateCommand
+        Oproot_Category = Connection.CreateCommand
+        Oproot_Sound = Connection.CreateCommand
+        Oproot_Rate = Connection.CreateCommand
 
         'Recordset
         If Not iTestFlag Then
@@ -522,14 +522,14 @@ Module DatabaseText
             Commands.Parameters.Add(New SqlCeParameter("iRemarks", SqlDbType.NVarChar, 200))
             Commands.Parameters.Add(New SqlCeParameter("iSearch", SqlDbType.NVarChar, 50))
             Commands.Parameters.Add(New SqlCeParameter("iImage", SqlDbType.NVarChar, 200))
-            Oproot_jetCommand.CommandText = "Select iCategoryId From tCategory Where iDescription=?"
-            Oproot_jetCommand.Parameters.Add(New SqlCeParameter("iDescription", SqlDbType.NVarChar, 50))
+            Oproot_Category.CommandText = "Select iCategoryId From tCategory Where iDescription=?"
+            Oproot_Category.Parameters.Add(New SqlCeParameter("iDescription", SqlDbType.NVarChar, 50))
 
-            Oproot_jetCommandC.CommandText = "Select iSoundId From tSound Where iDescription=?"
-            Oproot_jetCommandC.Parameters.Add(New SqlCeParameter("iDescription", SqlDbType.NVarChar, 50))
+            Oproot_Sound.CommandText = "Select iSoundId From tSound Where iDescription=?"
+            Oproot_Sound.Parameters.Add(New SqlCeParameter("iDescription", SqlDbType.NVarChar, 50))
 
-            Oproot_jetCommandR.CommandText = "Select iRateId From tRate Where iDescription=?"
-            Oproot_jetCommandR.Parameters.Add(New SqlCeParameter("iDescription", SqlDbType.NVarChar, 50))
+            Oproot_Rate.CommandText = "Select iRateId From tRate Where iDescription=?"
+            Oproot_Rate.Parameters.Add(New SqlCeParameter("iDescription", SqlDbType.NVarChar, 50))
 
 
             ' The connection is opened only for a real import. In test mode no statement runs and
@@ -594,9 +594,9 @@ Module DatabaseText
                         ' description cannot match and falls back to id 1.
                         CategoryDesc = Left(fGetPiece(Line, FieldCounter, iSeperator), 30)
                         If Not iTestFlag Then
-                            Oproot_jetCommand.Parameters("iDescription").Value = CategoryDesc
-                            Oproot_jetCommand.Prepare()
-                            CategoryId = CType(Oproot_jetCommand.ExecuteScalar(), Integer)
+                            Oproot_Category.Parameters("iDescription").Value = CategoryDesc
+                            Oproot_Category.Prepare()
+                            CategoryId = CType(Oproot_Category.ExecuteScalar(), Integer)
                         End If
                         ' ExecuteScalar gives Nothing when no description matches, which converts
                         ' to 0, and id 1 is then used. That is the first row of the lookup table,
@@ -618,9 +618,9 @@ Module DatabaseText
                         FieldCounter += 1
                         SoundDesc = Left(fGetPiece(Line, FieldCounter, iSeperator), 30)
                         If Not iTestFlag Then
-                            Oproot_jetCommandC.Parameters("iDescription").Value = SoundDesc
-                            Oproot_jetCommandC.Prepare()
-                            Sound = CType(Oproot_jetCommandC.ExecuteScalar(), Integer)
+                            Oproot_Sound.Parameters("iDescription").Value = SoundDesc
+                            Oproot_Sound.Prepare()
+                            Sound = CType(Oproot_Sound.ExecuteScalar(), Integer)
                         End If
                         If (Sound = 0 Or Not IsNumeric(Sound)) Then
                             Sound = 1
@@ -632,9 +632,9 @@ Module DatabaseText
                         FieldCounter += 1
                         RateDesc = Left(fGetPiece(Line, FieldCounter, iSeperator), 30)
                         If Not iTestFlag Then
-                            Oproot_jetCommandR.Parameters("iDescription").Value = RateDesc
-                            Oproot_jetCommandR.Prepare()
-                            Rate = CType(Oproot_jetCommandR.ExecuteScalar(), Integer)
+                            Oproot_Rate.Parameters("iDescription").Value = RateDesc
+                            Oproot_Rate.Prepare()
+                            Rate = CType(Oproot_Rate.ExecuteScalar(), Integer)
                         End If
                         If (Rate = 0 Or Not IsNumeric(Rate)) Then
                             Rate = 1
@@ -804,21 +804,21 @@ Module DatabaseText
     Public Function fCheckRecord( _
     ByVal MyTableName As String, _
     ByVal MyField As String, _
-    ByVal MyWorkLossValue As String, _
-    ByVal MyWorkLoss As String, _
+    ByVal MyKeyValue As String, _
+    ByVal MyKeyField As String, _
     ByVal MyRecordId As Integer) As Boolean
 
         Dim MyTempValue As Integer
-        Dim Oproot_Category As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
         Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
-        Oproot_Category = Connection.CreateCommand()
+        Oproot_Command = Connection.CreateCommand()
 
-        Oproot_Category.CommandText = "Select " & MyField & " from " & MyTableName & " Where " & MyWorkLoss & "=?"
+        Oproot_Command.CommandText = "Select " & MyField & " from " & MyTableName & " Where " & MyKeyField & "=?"
         ' A Nothing value is sent as an empty string.
-        Oproot_Category.Parameters.Add(New SqlCeParameter("iValue", If(MyWorkLossValue, "")))
+        Oproot_Command.Parameters.Add(New SqlCeParameter("iValue", If(MyKeyValue, "")))
         Try
             Connection.Open()
-            MyTempValue = CType(Oproot_Category.ExecuteScalar(), Integer)
+            MyTempValue = CType(Oproot_Command.ExecuteScalar(), Integer)
             ' MyField is expected to be the id column. In Insert mode any match rejects the
             ' description. In Edit mode only a match on a different row does, so saving a row with
             ' its own description passes. Any other gvInputMode returns True.
@@ -846,20 +846,20 @@ Module DatabaseText
     Public Function fRetrieveId( _
     ByVal MyTableName As String, _
     ByVal MyField As String, _
-    ByVal MyWorkLossValue As String, _
-    ByVal MyWorkLoss As String) As Integer
+    ByVal MyKeyValue As String, _
+    ByVal MyKeyField As String) As Integer
 
         Dim MyId As Integer
-        Dim Oproot_Category As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
         Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
-        Oproot_Category = Connection.CreateCommand()
+        Oproot_Command = Connection.CreateCommand()
 
-        Oproot_Category.CommandText = "Select " & MyField & " from " & MyTableName & " Where " & MyWorkLoss & "=?"
-        Oproot_Category.Parameters.Add(New SqlCeParameter("iValue", If(MyWorkLossValue, "")))
+        Oproot_Command.CommandText = "Select " & MyField & " from " & MyTableName & " Where " & MyKeyField & "=?"
+        Oproot_Command.Parameters.Add(New SqlCeParameter("iValue", If(MyKeyValue, "")))
         Try
             Connection.Open()
             ' The result is 0 when nothing matches or when an error occurred.
-            MyId = CType(Oproot_Category.ExecuteScalar(), Integer)
+            MyId = CType(Oproot_Command.ExecuteScalar(), Integer)
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
             MsgBox(seException.Message, 0, gvMsgHeader)
@@ -877,25 +877,25 @@ Module DatabaseText
     ByVal MyTableName As String, _
     ByVal MyField As String, _
     ByVal MyFieldValue As String, _
-    ByVal MyWorkLossValue As String, _
-    ByVal MyWorkLoss As String)
+    ByVal MyKeyValue As String, _
+    ByVal MyKeyField As String)
 
-        Dim Oproot_Category As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
         Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
-        Oproot_Category = Connection.CreateCommand()
+        Oproot_Command = Connection.CreateCommand()
 
         If MyInputType = "Insert" Then
-            Oproot_Category.CommandText = "Insert into " & MyTableName & " ( " & MyField & " ) Values ( ? )"
+            Oproot_Command.CommandText = "Insert into " & MyTableName & " ( " & MyField & " ) Values ( ? )"
         Else
-            ' MyWorkLossValue goes into the SQL text as it stands, so it must be a literal the
+            ' MyKeyValue goes into the SQL text as it stands, so it must be a literal the
             ' engine accepts, such as a numeric id. Only the new field value is a parameter. Any
             ' type other than "Insert" runs the update.
-            Oproot_Category.CommandText = "Update " & MyTableName & " Set " & MyField & "=? Where " & MyWorkLoss & "=" & MyWorkLossValue
+            Oproot_Command.CommandText = "Update " & MyTableName & " Set " & MyField & "=? Where " & MyKeyField & "=" & MyKeyValue
         End If
-        Oproot_Category.Parameters.Add(New SqlCeParameter("iValue", If(MyFieldValue, "")))
+        Oproot_Command.Parameters.Add(New SqlCeParameter("iValue", If(MyFieldValue, "")))
         Try
             Connection.Open()
-            Oproot_Category.ExecuteNonQuery()
+            Oproot_Command.ExecuteNonQuery()
             MsgBox("Record updated!", 0, gvMsgHeader)
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
@@ -989,14 +989,8 @@ Module DatabaseText
     ByVal iRecordId As Integer)
 
         Dim Oproot_jetCommand As System.Data.SqlServerCe.SqlCeCommand
-        Dim Oproot_jetCommandC As System.Data.SqlServerCe.SqlCeCommand
-        Dim Oproot_jetCommandS As System.Data.SqlServerCe.SqlCeCommand
-        Dim Oproot_jetCommandR As System.Data.SqlServerCe.SqlCeCommand
         Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
         Oproot_jetCommand = Connection.CreateCommand
-        Oproot_jetCommandC = Connection.CreateCommand
-        Oproot_jetCommandS = Connection.CreateCommand
-        Oproot_jetCommandR = Connection.CreateCommand
 
         If iUpdateType = "Insert" Then
             Oproot_jetCommand.CommandText = "Insert into tRecords(iTitle,iDirector,iProducer,iActors,iSoundId,iCategoryId,iRateId, iReleased,iYear,iPlay,iCost,iEarnings,iAwards,iAwardsNo,iNominations,iNominationsNo,iRemarks,iSearch,iImage)Values(?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
@@ -1148,8 +1142,6 @@ Module DatabaseText
         '---------------------------------------------------------------
         'Function to export current datatable or selection to a CSV file
         '---------------------------------------------------------------
-        Dim TitleFlag As Boolean = True
-        Dim RecordFlag As Boolean = True
         Dim currentRow As DataRow
         Dim currentLine As String
         Dim FileToSave As SaveFileDialog
@@ -1296,16 +1288,16 @@ Module DatabaseText
 
     Public Function fCheckDbVersion() As Integer
         Dim MyTempValue As Integer
-        Dim Oproot_Category As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
         Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
-        Oproot_Category = Connection.CreateCommand()
+        Oproot_Command = Connection.CreateCommand()
 
-        Oproot_Category.CommandText = "Select iversion from tVersion"
+        Oproot_Command.CommandText = "Select iversion from tVersion"
         Try
             Connection.Open()
             ' An empty tVersion gives Nothing, which converts to 0, and the caller treats 0 as no
             ' upgrade.
-            MyTempValue = CType(Oproot_Category.ExecuteScalar(), Integer)
+            MyTempValue = CType(Oproot_Command.ExecuteScalar(), Integer)
             Return MyTempValue
         Catch seException As SqlCeException
             ' A SqlCeException with NativeError 0 is reported as version 1, which makes pDBUpgrade
@@ -1342,12 +1334,12 @@ Module DatabaseText
                 If myVersionNo < 2 Then
                     Oproot_Command.CommandText = "Create Table tVersion(iVersion int not null)"
                     Oproot_Command.ExecuteNonQuery()
-                    Oproot_Command.CommandText = pCreateTable1()
+                    Oproot_Command.CommandText = pCreateTableLoan()
                     Oproot_Command.ExecuteNonQuery()
                     Oproot_Command.CommandText = "CREATE INDEX idxLoan_RecordId ON tLoan (iRecordId)"
                     Oproot_Command.Prepare()
                     Oproot_Command.ExecuteNonQuery()
-                    Oproot_Command.CommandText = pCreateTable2()
+                    Oproot_Command.CommandText = pCreateTableLoanHistory()
                     Oproot_Command.ExecuteNonQuery()
                     Oproot_Command.CommandText = "CREATE INDEX idxLoanHistroy_RecordId ON tLoanHistory (iRecordId)"
                     Oproot_Command.Prepare()
@@ -1648,8 +1640,6 @@ Module DatabaseText
         '---------------------------------------------------------------
         'Function to export current datatable or selection to a CSV file
         '---------------------------------------------------------------
-        Dim TitleFlag As Boolean = True
-        Dim RecordFlag As Boolean = True
         Dim currentRow As DataRow
         Dim currentLine As String
         Dim FileToSave As SaveFileDialog
@@ -1735,9 +1725,9 @@ Module DatabaseText
         Dim MyField1 As String
         Dim MyField2 As String
         Dim sqlstringGrp As String
-        Dim Oproot_Categories As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
         Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
-        Oproot_Categories = Connection.CreateCommand()
+        Oproot_Command = Connection.CreateCommand()
         Dim MyCounter As Short
         Dim rdr As SqlCeDataReader
         Dim grpField As String
@@ -1786,9 +1776,9 @@ Module DatabaseText
             sqlstringGrp &= " Group By t.i" & grpField & " order by t.i" & grpField & ""
         End If
         Try
-            Oproot_Categories.CommandText = sqlstringGrp
+            Oproot_Command.CommandText = sqlstringGrp
             Connection.Open()
-            rdr = Oproot_Categories.ExecuteReader()
+            rdr = Oproot_Command.ExecuteReader()
 
             'Initialise the result table
             For MyCounter = 0 To 10
@@ -1835,8 +1825,6 @@ Module DatabaseText
         '---------------------------------------------------------------
         'Function to export current datatable or selection to a CSV file
         '---------------------------------------------------------------
-        Dim TitleFlag As Boolean = True
-        Dim RecordFlag As Boolean = True
         Dim currentLine As String
         Dim FileToSave As SaveFileDialog
         Dim myStreamWriter As StreamWriter

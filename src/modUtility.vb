@@ -79,11 +79,11 @@ Module modUtility
         Return MyFields(MyPiece - 1)
     End Function
 
-    Public Function pCreateTable1() As String
+    Public Function pCreateTableLoan() As String
         Return "Create Table tLoan(iRecordId int not null,iTitle nvarchar(50),iOwner nvarchar(50),iDateOut datetime,iDateIn datetime,iToWhom nvarchar(50))"
     End Function
 
-    Public Function pCreateTable2() As String
+    Public Function pCreateTableLoanHistory() As String
         Return "Create Table tLoanHistory(iRecordId int not null,iTitle nvarchar(50),iOwner nvarchar(50),iToWhom nvarchar(50),iDateOut datetime,iLoanDays int)"
     End Function
 
