@@ -15,7 +15,7 @@ Module DatabaseText
     ''' </summary>
     Public Sub pDeleteDB()
         Dim Oproot_savedb As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_savedb = Connection.CreateCommand
         Oproot_savedb.CommandText = "Delete from tRecords"
 
@@ -24,9 +24,9 @@ Module DatabaseText
         Try
             Oproot_savedb.ExecuteNonQuery()
         Catch seException As SqlCeException
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -51,10 +51,10 @@ Module DatabaseText
             End If
         Catch ioException As IOException
             Cursor.ShowWaitCursor(False)
-            MsgBox(ioException.Message, 0, gvMsgHeader)
+            MsgBox(ioException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         End Try
     End Sub
 
@@ -69,7 +69,7 @@ Module DatabaseText
         MyText.Text = gvCurrentDatabase
 
         Dim OpRoot_Rec As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         OpRoot_Rec = Connection.CreateCommand()
         OpRoot_Rec.CommandText = "Select Count(*) from trecords"
         Try
@@ -79,10 +79,10 @@ Module DatabaseText
             MyRecords.Text = CType(OpRoot_Rec.ExecuteScalar(), String)
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -109,7 +109,7 @@ Module DatabaseText
     Public Function pLoadRdStats(ByVal MyEnquiryType As Integer) As String
         Dim Result As String
         Dim OpRoot_Rec As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         OpRoot_Rec = Connection.CreateCommand()
 
         Select Case MyEnquiryType
@@ -134,14 +134,14 @@ Module DatabaseText
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
             Result = ""
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch seException As System.InvalidCastException
             Cursor.ShowWaitCursor(False)
             Result = ""
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
             Result = ""
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -153,13 +153,13 @@ Module DatabaseText
     ByVal DatabaseName As String)
         ' The paths here are built from gvCurrentFolder and DatabaseName, not gvCurrentDatabase,
         ' so creation works before the current database has been set.
-        Dim SqlNew_Database As System.Data.SqlServerCe.SqlCeEngine = New SqlServerCe.SqlCeEngine(("DataSource=" & gvCurrentFolder & DatabaseName))
+        Dim SqlNew_Database As System.Data.SqlServerCe.SqlCeEngine = New SqlServerCe.SqlCeEngine("DataSource=" & gvCurrentFolder & DatabaseName)
         Dim OpRoot_Category As System.Data.SqlServerCe.SqlCeCommand
         Dim OpRoot_Rate As System.Data.SqlServerCe.SqlCeCommand
         Dim OpRoot_Sound As System.Data.SqlServerCe.SqlCeCommand
         Dim OpRoot_Rec As System.Data.SqlServerCe.SqlCeCommand
         Dim SqlPhrase As String
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentFolder & DatabaseName))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentFolder & DatabaseName)
         OpRoot_Category = Connection.CreateCommand()
         OpRoot_Rate = Connection.CreateCommand()
         OpRoot_Sound = Connection.CreateCommand()
@@ -342,10 +342,10 @@ Module DatabaseText
 
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -355,7 +355,7 @@ Module DatabaseText
     ByVal MyTableName As String, _
     ByRef MyComboBox As System.Windows.Forms.ComboBox)
         Dim Oproot_loadrd As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_loadrd = Connection.CreateCommand()
 
         MyComboBox.Items.Clear()
@@ -371,10 +371,10 @@ Module DatabaseText
 
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -384,7 +384,7 @@ Module DatabaseText
     ByVal MyTableName As String, _
     ByRef MyListBox As System.Windows.Forms.ListBox)
         Dim Oproot_loadrd As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_loadrd = Connection.CreateCommand()
 
         MyListBox.Items.Clear()
@@ -399,10 +399,10 @@ Module DatabaseText
             End While
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -412,7 +412,7 @@ Module DatabaseText
     ByRef MyListBox As System.Windows.Forms.ListBox, _
     ByRef MyComboBox As System.Windows.Forms.ComboBox)
         Dim Oproot_loadrd As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_loadrd = Connection.CreateCommand()
 
         MyListBox.Items.Clear()
@@ -428,10 +428,10 @@ Module DatabaseText
             End While
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -489,7 +489,7 @@ Module DatabaseText
         Dim KeepReading As Boolean
         Dim Line As String
         Dim Commands As SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Dim Oproot_Category As System.Data.SqlServerCe.SqlCeCommand
         Dim Oproot_Sound As System.Data.SqlServerCe.SqlCeCommand
         Dim Oproot_Rate As System.Data.SqlServerCe.SqlCeCommand
@@ -777,20 +777,20 @@ Module DatabaseText
             Cursor.ShowWaitCursor(False)
 
             If iTestFlag Then
-                MsgBox("Test Importation completed successfully!" & Chr(13) & "Lines processed:" & mCounter, 0, gvMsgHeader)
+                MsgBox("Test Importation completed successfully!" & Chr(13) & "Lines processed:" & mCounter, MsgBoxStyle.OkOnly, gvMsgHeader)
             Else
-                MsgBox("Importation completed successfully!" & Chr(13) & "Records imported:" & mCounter, 0, gvMsgHeader)
+                MsgBox("Importation completed successfully!" & Chr(13) & "Records imported:" & mCounter, MsgBoxStyle.OkOnly, gvMsgHeader)
             End If
 
         Catch formatException As FormatException
             Cursor.ShowWaitCursor(False)
-            MsgBox(formatException.Message & Chr(13) & "Line No:" & mCounter, 0, gvMsgHeader)
+            MsgBox(formatException.Message & Chr(13) & "Line No:" & mCounter, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message & Chr(13) & "Line No:" & mCounter, 0, gvMsgHeader)
+            MsgBox(seException.Message & Chr(13) & "Line No:" & mCounter, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox("An error has been encountered. " & Chr(13) & " Check format, sequence and number of fields. " & Chr(13) & " Line No:" & mCounter, 0, gvMsgHeader)
+            MsgBox("An error has been encountered. " & Chr(13) & " Check format, sequence and number of fields. " & Chr(13) & " Line No:" & mCounter, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             If Not objStreamReader Is Nothing Then objStreamReader.Close()
             ' The connection is closed only outside test mode, because that is the only case in
@@ -810,7 +810,7 @@ Module DatabaseText
 
         Dim MyTempValue As Integer
         Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_Command = Connection.CreateCommand()
 
         Oproot_Command.CommandText = "Select " & MyField & " from " & MyTableName & " Where " & MyKeyField & "=?"
@@ -823,10 +823,10 @@ Module DatabaseText
             ' description. In Edit mode only a match on a different row does, so saving a row with
             ' its own description passes. Any other gvInputMode returns True.
             If MyTempValue > 0 And gvInputMode = "Insert" Then
-                MsgBox("Description already on file.", 0, gvMsgHeader)
+                MsgBox("Description already on file.", MsgBoxStyle.OkOnly, gvMsgHeader)
                 fCheckRecord = False
             ElseIf MyTempValue > 0 And gvInputMode = "Edit" And MyTempValue <> MyRecordId Then
-                MsgBox("Description already on file.", 0, gvMsgHeader)
+                MsgBox("Description already on file.", MsgBoxStyle.OkOnly, gvMsgHeader)
                 fCheckRecord = False
             Else
                 fCheckRecord = True
@@ -834,10 +834,10 @@ Module DatabaseText
         Catch seException As SqlCeException
             ' On a database error no value is assigned, so the function returns False.
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -851,7 +851,7 @@ Module DatabaseText
 
         Dim MyId As Integer
         Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_Command = Connection.CreateCommand()
 
         Oproot_Command.CommandText = "Select " & MyField & " from " & MyTableName & " Where " & MyKeyField & "=?"
@@ -862,10 +862,10 @@ Module DatabaseText
             MyId = CType(Oproot_Command.ExecuteScalar(), Integer)
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -881,7 +881,7 @@ Module DatabaseText
     ByVal MyKeyField As String)
 
         Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_Command = Connection.CreateCommand()
 
         If MyInputType = "Insert" Then
@@ -896,13 +896,13 @@ Module DatabaseText
         Try
             Connection.Open()
             Oproot_Command.ExecuteNonQuery()
-            MsgBox("Record updated!", 0, gvMsgHeader)
+            MsgBox("Record updated!", MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -912,7 +912,7 @@ Module DatabaseText
     ByVal SQLText As String) As Boolean
 
         Try
-            Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+            Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
             Dim TempAdapter As New SqlCeDataAdapter(SQLText, Connection)
             ' dsMovies is not cleared here, so Fill adds rows to its tRecords table on top of any
             ' it already holds. The adapter opens and closes the connection itself. SQLText runs
@@ -921,18 +921,18 @@ Module DatabaseText
             Return True
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox("Unable to complete search." & Chr(13) & "Check search parameters.", 0, gvMsgHeader)
+            MsgBox("Unable to complete search." & Chr(13) & "Check search parameters.", MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox("Unable to complete search." & Chr(13) & "Check search parameters.", 0, gvMsgHeader)
+            MsgBox("Unable to complete search." & Chr(13) & "Check search parameters.", MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         End Try
     End Function
 
     Public Function pCompactDb(ByVal MyValue As Boolean) As Boolean
         Dim syntax As String
-        Dim Engine As New System.Data.SqlServerCe.SqlCeEngine(("DataSource=" & gvCurrentDatabase))
+        Dim Engine As New System.Data.SqlServerCe.SqlCeEngine("DataSource=" & gvCurrentDatabase)
         Try
             Cursor.ShowWaitCursor(True)
             syntax = "Database compacted successfully!"
@@ -945,20 +945,20 @@ Module DatabaseText
             End If
             ' Compact writes a new file beside the database. The original is deleted and replaced
             ' only after Compact returns, so a failed compact leaves the original in place.
-            Engine.Compact(("DataSource=" & gvCurrentDatabase & ".tmp"))
+            Engine.Compact("DataSource=" & gvCurrentDatabase & ".tmp")
             Engine.Dispose()
             File.Delete(gvCurrentDatabase)
             File.Move(gvCurrentDatabase & ".tmp", gvCurrentDatabase)
             Cursor.ShowWaitCursor(False)
-            MsgBox(syntax, 0, gvMsgHeader)
+            MsgBox(syntax, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return True
         Catch compactException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(compactException.Message, 0, gvMsgHeader)
+            MsgBox(compactException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Finally
             Engine.Dispose()
@@ -989,7 +989,7 @@ Module DatabaseText
     ByVal iRecordId As Integer)
 
         Dim Oproot_jetCommand As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_jetCommand = Connection.CreateCommand
 
         If iUpdateType = "Insert" Then
@@ -1055,14 +1055,14 @@ Module DatabaseText
             'update Record
             Oproot_jetCommand.ExecuteNonQuery()
             Cursor.ShowWaitCursor(False)
-            MsgBox("Record updated successfully!", 0, gvMsgHeader)
+            MsgBox("Record updated successfully!", MsgBoxStyle.OkOnly, gvMsgHeader)
 
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -1108,7 +1108,7 @@ Module DatabaseText
 
     Public Function pDBDeleteRecord(ByVal MyRecordId As Integer, ByVal MyRowIndex As Integer) As Boolean
         Dim Oproot_jetCommand As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_jetCommand = Connection.CreateCommand
         ' MyRecordId is an Integer, so concatenating it yields a plain number.
         Oproot_jetCommand.CommandText = "Delete from trecords Where iRecordId = " & MyRecordId
@@ -1123,15 +1123,15 @@ Module DatabaseText
                     dtRecords.Rows.Remove(MyRecord)
                 Next
             End If
-            MsgBox("Record deleted!", 0, gvMsgHeader)
+            MsgBox("Record deleted!", MsgBoxStyle.OkOnly, gvMsgHeader)
             Return True
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Finally
             Connection.Close()
@@ -1181,11 +1181,11 @@ Module DatabaseText
                     End If
                     myStreamWriter.Close()
                     Cursor.ShowWaitCursor(False)
-                    MsgBox("File exported successfully!", 0, gvMsgHeader)
+                    MsgBox("File exported successfully!", MsgBoxStyle.OkOnly, gvMsgHeader)
                 End If
             End If
         Catch Exception As Exception
-            MsgBox(Exception.Message, 0, gvMsgHeader)
+            MsgBox(Exception.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         End Try
     End Sub
 
@@ -1213,7 +1213,7 @@ Module DatabaseText
         Catch Exception As Exception
             Cursor.ShowWaitCursor(False)
             gpDBPath = False
-            MsgBox(Exception.Message, 0, gvMsgHeader)
+            MsgBox(Exception.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         End Try
     End Function
 
@@ -1223,9 +1223,8 @@ Module DatabaseText
         '----------------------------------------------------------------------------------
 
         Try
-            ' Style 4 shows Yes and No buttons, and 6 is the Yes result. Any other answer returns
-            ' False and changes nothing.
-            If MsgBox("This action will change database path and name to original settings." & Chr(13) & "Ok to continue?", 4, gvMsgHeader) = 6 Then
+            ' Any answer other than Yes returns False and changes nothing.
+            If MsgBox("This action will change database path and name to original settings." & Chr(13) & "Ok to continue?", MsgBoxStyle.YesNo, gvMsgHeader) = MsgBoxResult.Yes Then
                 Cursor.ShowWaitCursor(True)
                 ' File.Move fails if data.sdf already exists in gvApplicationPath. The globals are
                 ' updated only after the move and WritePath succeed, so a failure leaves them on
@@ -1241,7 +1240,7 @@ Module DatabaseText
         Catch Exception As Exception
             Cursor.ShowWaitCursor(False)
             gpDBDefaultPath = False
-            MsgBox(Exception.Message, 0, gvMsgHeader)
+            MsgBox(Exception.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         End Try
     End Function
 
@@ -1252,7 +1251,7 @@ Module DatabaseText
 
         Dim FlagCannotDelete As Integer
         Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_Command = Connection.CreateCommand
 
         'Check if record in use then no deletion is allowed
@@ -1262,24 +1261,24 @@ Module DatabaseText
             FlagCannotDelete = CType(Oproot_Command.ExecuteScalar(), Integer)
             ' Any tRecords row that still references the id blocks the delete.
             If FlagCannotDelete > 0 Then
-                MsgBox("Record cannot be deleted as it is being used.", 0, gvMsgHeader)
+                MsgBox("Record cannot be deleted as it is being used.", MsgBoxStyle.OkOnly, gvMsgHeader)
                 gfDBDeleteMaintRecord = False
             Else
                 ' The same column name is used for the lookup table, so MyFieldName must exist in
                 ' both tRecords and MyTableType, such as iCategoryId in tCategory.
                 Oproot_Command.CommandText = "Delete from " & MyTableType & " Where " & MyFieldName & " = " & MyRecordId
                 Oproot_Command.ExecuteNonQuery()
-                MsgBox("Record deleted!", 0, gvMsgHeader)
+                MsgBox("Record deleted!", MsgBoxStyle.OkOnly, gvMsgHeader)
                 gfDBDeleteMaintRecord = True
             End If
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
             gfDBDeleteMaintRecord = False
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch Exception As Exception
             Cursor.ShowWaitCursor(False)
             gfDBDeleteMaintRecord = False
-            MsgBox(Exception.Message, 0, gvMsgHeader)
+            MsgBox(Exception.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -1289,7 +1288,7 @@ Module DatabaseText
     Public Function fCheckDbVersion() As Integer
         Dim MyTempValue As Integer
         Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_Command = Connection.CreateCommand()
 
         Oproot_Command.CommandText = "Select iversion from tVersion"
@@ -1307,12 +1306,12 @@ Module DatabaseText
                 Return 1
             Else
                 Cursor.ShowWaitCursor(False)
-                MsgBox(seException.Message, 0, gvMsgHeader)
+                MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
                 Return 0
             End If
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return 0
         Finally
             Connection.Close()
@@ -1325,7 +1324,7 @@ Module DatabaseText
         If gvDBVersionNo <> myVersionNo Then
 
             Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
-            Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+            Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
             Oproot_Command = Connection.CreateCommand
             Try
                 Connection.Open()
@@ -1386,13 +1385,13 @@ Module DatabaseText
                 ' The message appears after whichever branch ran. If a statement fails, the
                 ' handlers show that error instead, and statements that had already run stay
                 ' applied.
-                MsgBox("Database upgraded to V1.06", 0, gvMsgHeader)
+                MsgBox("Database upgraded to V1.06", MsgBoxStyle.OkOnly, gvMsgHeader)
             Catch seException As SqlCeException
                 Cursor.ShowWaitCursor(False)
-                MsgBox(seException.Message, 0, gvMsgHeader)
+                MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Catch eException As Exception
                 Cursor.ShowWaitCursor(False)
-                MsgBox(eException.Message, 0, gvMsgHeader)
+                MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Finally
                 Connection.Close()
             End Try
@@ -1407,7 +1406,7 @@ Module DatabaseText
     ByRef MyText As System.Windows.Forms.TextBox, _
     ByRef MyStatus As System.Windows.Forms.TextBox)
         Dim Oproot_loan As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_loan = Connection.CreateCommand()
         Oproot_loan.CommandText = "Select * from tloan where iRecordid = " & recordId
         Try
@@ -1425,10 +1424,10 @@ Module DatabaseText
             End While
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Finally
             Connection.Close()
         End Try
@@ -1444,7 +1443,7 @@ Module DatabaseText
     ByVal MyWhom As String) As Boolean
 
         Dim Oproot_Loan As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_Loan = Connection.CreateCommand()
 
         Cursor.ShowWaitCursor(True)
@@ -1483,19 +1482,19 @@ Module DatabaseText
             Oproot_Loan.ExecuteNonQuery()
             Cursor.ShowWaitCursor(False)
             If iUpdateType = "Insert" Then
-                MsgBox("Record inserted successfully.", 0, gvMsgHeader)
+                MsgBox("Record inserted successfully.", MsgBoxStyle.OkOnly, gvMsgHeader)
             Else
-                MsgBox("Record updated successfully.", 0, gvMsgHeader)
+                MsgBox("Record updated successfully.", MsgBoxStyle.OkOnly, gvMsgHeader)
             End If
             Return True
 
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Finally
             Connection.Close()
@@ -1506,7 +1505,7 @@ Module DatabaseText
     Public Function fLoanDelete(ByVal MyRecordId As Integer) As Boolean
 
         Dim Oproot_Loan As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_Loan = Connection.CreateCommand()
 
         Cursor.ShowWaitCursor(True)
@@ -1518,15 +1517,15 @@ Module DatabaseText
             Oproot_Loan.Parameters("iRecordId").Value = MyRecordId
             Oproot_Loan.ExecuteNonQuery()
             Cursor.ShowWaitCursor(False)
-            MsgBox("Loan cancelled!", 0, gvMsgHeader)
+            MsgBox("Loan cancelled!", MsgBoxStyle.OkOnly, gvMsgHeader)
             Return True
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Finally
             Connection.Close()
@@ -1543,7 +1542,7 @@ Module DatabaseText
 
         Dim Oproot_History As System.Data.SqlServerCe.SqlCeCommand
         Dim Oproot_Loan As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_History = Connection.CreateCommand()
 
         Cursor.ShowWaitCursor(True)
@@ -1581,16 +1580,16 @@ Module DatabaseText
             Oproot_Loan.ExecuteNonQuery()
 
             Cursor.ShowWaitCursor(False)
-            MsgBox("Record updated.", 0, gvMsgHeader)
+            MsgBox("Record updated.", MsgBoxStyle.OkOnly, gvMsgHeader)
             Return True
 
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Finally
             Connection.Close()
@@ -1616,7 +1615,7 @@ Module DatabaseText
         If MyParam Then
             ' When MyParam is True, SQLText must contain @DateDue. Today supplies the current date
             ' with a midnight time.
-            parameter = New SqlCeParameter(("@DateDue"), SqlDbType.DateTime)
+            parameter = New SqlCeParameter("@DateDue", SqlDbType.DateTime)
             dataAdapter.SelectCommand.Parameters.Add(parameter)
             parameter.Value = Today
         End If
@@ -1625,11 +1624,11 @@ Module DatabaseText
             fSearchLoanDB = True
         Catch ex As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(ex.Message, 0, gvMsgHeader)
+            MsgBox(ex.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             fSearchLoanDB = False
         Catch eException As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(eException.Message, 0, gvMsgHeader)
+            MsgBox(eException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             fSearchLoanDB = False
         Finally
             connection.Close()
@@ -1688,12 +1687,12 @@ Module DatabaseText
                     End If
                     myStreamWriter.Close()
                     Cursor.ShowWaitCursor(False)
-                    MsgBox("File exported successfully.", 0, gvMsgHeader)
+                    MsgBox("File exported successfully.", MsgBoxStyle.OkOnly, gvMsgHeader)
                 End If
             End If
         Catch Exception As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(Exception.Message, 0, gvMsgHeader)
+            MsgBox(Exception.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         End Try
     End Sub
     Public Sub gpRemoveRow(ByVal MyIndex As Integer)
@@ -1726,7 +1725,7 @@ Module DatabaseText
         Dim MyField2 As String
         Dim sqlstringGrp As String
         Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
-        Dim Connection As New SqlCeConnection(("DataSource=" & gvCurrentDatabase))
+        Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
         Oproot_Command = Connection.CreateCommand()
         Dim MyCounter As Short
         Dim rdr As SqlCeDataReader
@@ -1809,11 +1808,11 @@ Module DatabaseText
             Return True
         Catch seException As SqlCeException
             Cursor.ShowWaitCursor(False)
-            MsgBox(seException.Message, 0, gvMsgHeader)
+            MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Catch Exception As Exception
             Cursor.ShowWaitCursor(False)
-            MsgBox(Exception.Message, 0, gvMsgHeader)
+            MsgBox(Exception.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
             Return False
         Finally
             Connection.Close()
@@ -1854,11 +1853,11 @@ Module DatabaseText
                     Loop Until mySub > 10
                     myStreamWriter.Close()
                     Cursor.ShowWaitCursor(False)
-                    MsgBox("File exported successfully!", 0, gvMsgHeader)
+                    MsgBox("File exported successfully!", MsgBoxStyle.OkOnly, gvMsgHeader)
                 End If
             End If
         Catch Exception As Exception
-            MsgBox(Exception.Message, 0, gvMsgHeader)
+            MsgBox(Exception.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         End Try
     End Sub
 

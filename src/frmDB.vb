@@ -30,8 +30,7 @@ Public Class frmDB
     End Sub
 
     Private Sub btnDB_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDB_Delete.Click
-        ' Style 4 shows Yes and No buttons, and 6 is the Yes result.
-        If MsgBox("This action will delete all records." & Chr(13) & "Ok to continue?", 4, gvMsgHeader) = 6 Then
+        If MsgBox("This action will delete all records." & Chr(13) & "Ok to continue?", MsgBoxStyle.YesNo, gvMsgHeader) = MsgBoxResult.Yes Then
             pDeleteDB()
         End If
         pLoadDbStats(lblDB_Size, lblDB_Records, txtDB_Path)

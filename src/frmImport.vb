@@ -42,9 +42,9 @@ Public Class frmImport
         ' The path is required only while the button reads "Import". That same caption also
         ' selects the import branch, so changing the text set in Load disables both.
         If txtInOut_Path.Text = "" And btnInOut_Act.Text = "Import" Then
-            MsgBox("Please select file to import.", 0, gvMsgHeader)
+            MsgBox("Please select file to import.", MsgBoxStyle.OkOnly, gvMsgHeader)
         ElseIf cboInOut_Seperator.Text = "" Then
-            MsgBox("Please select file seperator.", 0, gvMsgHeader)
+            MsgBox("Please select file seperator.", MsgBoxStyle.OkOnly, gvMsgHeader)
             cboInOut_Seperator.Focus()
         ElseIf btnInOut_Act.Text = "Import" Then
             'Import new text file
@@ -69,9 +69,9 @@ Public Class frmImport
     Private Sub btnInOut_Test_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInOut_Test.Click
 
         If txtInOut_Path.Text = "" Then
-            MsgBox("Please select file to test.", 0, gvMsgHeader)
+            MsgBox("Please select file to test.", MsgBoxStyle.OkOnly, gvMsgHeader)
         ElseIf cboInOut_Seperator.Text = "" Then
-            MsgBox("Please select file seperator.", 0, gvMsgHeader)
+            MsgBox("Please select file seperator.", MsgBoxStyle.OkOnly, gvMsgHeader)
             cboInOut_Seperator.Focus()
         Else
             'Test only

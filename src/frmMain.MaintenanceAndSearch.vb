@@ -227,8 +227,8 @@ Partial Public Class frmMain
         ' Assigning Nothing does not release the old bitmap, so it is disposed first to free its
         ' memory.
         If pbxDetails_Image.Image IsNot Nothing Then
-            pbxDetails_Image.Image.Dispose()        'dispose
-            pbxDetails_Image.Image = Nothing			    'drop
+            pbxDetails_Image.Image.Dispose()
+            pbxDetails_Image.Image = Nothing
         End If
     End Sub
 

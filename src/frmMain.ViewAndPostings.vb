@@ -35,8 +35,8 @@ Partial Public Class frmMain
             nudDetails_Nominations.Value = CInt(rsMovies(0).Item("iNominationsNo"))
             ' The format gives thousands separators and two decimals, for example 1234.5 shows as
             ' "1,234.50" and 0 as "0.00".
-            txtDetails_Cost.Text = Microsoft.VisualBasic.Format((rsMovies(0).Item("iCost")), "##,###,###,##0.00")
-            txtDetails_Earnings.Text = Microsoft.VisualBasic.Format((rsMovies(0).Item("iEarnings")), "##,###,###,##0.00")
+            txtDetails_Cost.Text = Microsoft.VisualBasic.Format(rsMovies(0).Item("iCost"), "##,###,###,##0.00")
+            txtDetails_Earnings.Text = Microsoft.VisualBasic.Format(rsMovies(0).Item("iEarnings"), "##,###,###,##0.00")
             txtDetails_Search.Text = CStr(rsMovies(0).Item("iSearch"))
             txtDetails_Remarks.Text = CStr(rsMovies(0).Item("iRemarks"))
             ' The previous picture is released before a new one is loaded, so moving between
