@@ -14,15 +14,15 @@ Module DatabaseText
     ''' This removes every movie record. The lookup, loan and version tables are left untouched.
     ''' </summary>
     Public Sub pDeleteDB()
-        Dim Oproot_savedb As System.Data.SqlServerCe.SqlCeCommand
+        Dim Oproot_Command As System.Data.SqlServerCe.SqlCeCommand
         Dim Connection As New SqlCeConnection("DataSource=" & gvCurrentDatabase)
-        Oproot_savedb = Connection.CreateCommand
-        Oproot_savedb.CommandText = "Delete from tRecords"
+        Oproot_Command = Connection.CreateCommand
+        Oproot_Command.CommandText = "Delete from tRecords"
 
         ' Open sits outside the Try, so an open failure reaches the caller.
         Connection.Open()
         Try
-            Oproot_savedb.ExecuteNonQuery()
+            Oproot_Command.ExecuteNonQuery()
         Catch seException As SqlCeException
             MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         Catch eException As Exception
@@ -135,7 +135,7 @@ Module DatabaseText
             Cursor.ShowWaitCursor(False)
             Result = ""
             MsgBox(seException.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
-        Catch seException As System.InvalidCastException
+        Catch castException As System.InvalidCastException
             Cursor.ShowWaitCursor(False)
             Result = ""
         Catch eException As Exception
@@ -1695,16 +1695,15 @@ Module DatabaseText
             MsgBox(Exception.Message, MsgBoxStyle.OkOnly, gvMsgHeader)
         End Try
     End Sub
-    Public Sub gpRemoveRow(ByVal MyIndex As Integer)
+    Public Sub gpRemoveRow(ByVal MyRecordId As Integer)
         'Remove deleted row from the table to display changes
         Dim foundRows() As DataRow
         Dim CurrRw As DataRow
         Dim MySelect As String
 
-        ' MyIndex is a record id, not a row position, and every loan row of that record is
-        ' removed. Select returns an array, so removing rows while looping over it does not
-        ' disturb the loop.
-        MySelect = "iRecordId=" & MyIndex
+        ' Every loan row of the record is removed. Select returns an array, so removing rows while
+        ' looping over it does not disturb the loop.
+        MySelect = "iRecordId=" & MyRecordId
         foundRows = dtLoan.Select(MySelect)
         For Each CurrRw In foundRows
             dtLoan.Rows.Remove(CurrRw)

@@ -377,7 +377,7 @@ Partial Public Class frmMain
 
             ' The lookups are joined in the WHERE clause. A record appears only if its category,
             ' sound and rate ids all match existing rows in the lookup tables.
-            Dim gsQuery As String = "Select R.*,T.iDescription iSoundDescription," & _
+            Dim strQuery As String = "Select R.*,T.iDescription iSoundDescription," & _
             "C.iDescription iCategoryDescription,X.iDescription iRateDescription" & _
             " From tRecords R,tSound T,tCategory C,tRate X" & _
             " Where T.iSoundId=R.iSoundid and C.iCategoryId=R.iCategoryid" & _
@@ -416,7 +416,7 @@ Partial Public Class frmMain
                 ' should not fail here. The "R" invariant format always writes a dot as the
                 ' decimal separator; for example, 12,5 typed under a comma culture becomes 12.5 in
                 ' the SQL.
-                gsQuery = gsQuery & strOprStr & " " & NumericLiteral(txtSearch_Text1.Text)
+                strQuery = strQuery & strOprStr & " " & NumericLiteral(txtSearch_Text1.Text)
             ElseIf cboSearch_Type1.SelectedIndex = 0 _
                 Or cboSearch_Type1.SelectedIndex = 3 _
                 Or cboSearch_Type1.SelectedIndex = 6 Then
@@ -424,11 +424,11 @@ Partial Public Class frmMain
                 ' "%'". With the text Star, type 0 gives Like '%Star%' (contains), type 3 gives
                 ' Like 'Star%' (starts with), and type 6 gives not like 'Star%'. Single quotes are
                 ' doubled, so O'Brien becomes O''Brien.
-                gsQuery = gsQuery & strOprStr & Replace(txtSearch_Text1.Text, "'", "''") & "%'"
+                strQuery = strQuery & strOprStr & Replace(txtSearch_Text1.Text, "'", "''") & "%'"
             Else
                 ' The comparison operators (=, >, <, <>) carry no quote, so the value is wrapped
                 ' here. For text fields this compares strings, not numbers.
-                gsQuery = gsQuery & strOprStr & " '" & Replace(txtSearch_Text1.Text, "'", "''") & "'"
+                strQuery = strQuery & strOprStr & " '" & Replace(txtSearch_Text1.Text, "'", "''") & "'"
             End If
 
             If cboSearch_Fields2.SelectedIndex > 0 Then
@@ -440,7 +440,7 @@ Partial Public Class frmMain
                 ElseIf strField = "R.iRating" Then
                     strField = "X.iDescription"
                 End If
-                gsQuery = gsQuery & " and " & strField
+                strQuery = strQuery & " and " & strField
                 Select Case cboSearch_Type2.SelectedIndex
                     Case 0
                         strOprStr = " Like '%"
@@ -463,13 +463,13 @@ Partial Public Class frmMain
                 cboSearch_Fields2.SelectedIndex = 9 Or _
                 cboSearch_Fields2.SelectedIndex = 10 Or _
                 cboSearch_Fields2.SelectedIndex = 18 Then
-                    gsQuery = gsQuery & strOprStr & " " & NumericLiteral(txtSearch_Text2.Text)
+                    strQuery = strQuery & strOprStr & " " & NumericLiteral(txtSearch_Text2.Text)
                 ElseIf cboSearch_Type2.SelectedIndex = 0 _
                 Or cboSearch_Type2.SelectedIndex = 3 _
                 Or cboSearch_Type2.SelectedIndex = 6 Then
-                    gsQuery = gsQuery & strOprStr & Replace(txtSearch_Text2.Text, "'", "''") & "%'"
+                    strQuery = strQuery & strOprStr & Replace(txtSearch_Text2.Text, "'", "''") & "%'"
                 Else
-                    gsQuery = gsQuery & strOprStr & " '" & Replace(txtSearch_Text2.Text, "'", "''") & "'"
+                    strQuery = strQuery & strOprStr & " '" & Replace(txtSearch_Text2.Text, "'", "''") & "'"
                 End If
             End If
             If cboSearch_Fields3.SelectedIndex > 0 Then
@@ -481,7 +481,7 @@ Partial Public Class frmMain
                 ElseIf strField = "R.iRating" Then
                     strField = "X.iDescription"
                 End If
-                gsQuery = gsQuery & " and " & strField
+                strQuery = strQuery & " and " & strField
                 Select Case cboSearch_Type3.SelectedIndex
                     Case 0
                         strOprStr = " Like '%"
@@ -504,13 +504,13 @@ Partial Public Class frmMain
                 cboSearch_Fields3.SelectedIndex = 9 Or _
                 cboSearch_Fields3.SelectedIndex = 10 Or _
                 cboSearch_Fields3.SelectedIndex = 18 Then
-                    gsQuery = gsQuery & strOprStr & " " & NumericLiteral(txtSearch_Text3.Text)
+                    strQuery = strQuery & strOprStr & " " & NumericLiteral(txtSearch_Text3.Text)
                 ElseIf cboSearch_Type3.SelectedIndex = 0 _
                 Or cboSearch_Type3.SelectedIndex = 3 _
                 Or cboSearch_Type3.SelectedIndex = 6 Then
-                    gsQuery = gsQuery & strOprStr & Replace(txtSearch_Text3.Text, "'", "''") & "%'"
+                    strQuery = strQuery & strOprStr & Replace(txtSearch_Text3.Text, "'", "''") & "%'"
                 Else
-                    gsQuery = gsQuery & strOprStr & " '" & Replace(txtSearch_Text3.Text, "'", "''") & "'"
+                    strQuery = strQuery & strOprStr & " '" & Replace(txtSearch_Text3.Text, "'", "''") & "'"
                 End If
             End If
             ' The sort field uses the same name building and lookup mapping as the criteria, so
@@ -524,9 +524,9 @@ Partial Public Class frmMain
             ElseIf strfield2 = "R.iRating" Then
                 strfield2 = "X.iDescription"
             End If
-            gsQuery = gsQuery & " Order by " & strfield2
+            strQuery = strQuery & " Order by " & strfield2
             Cursor.ShowWaitCursor(True)
-            If fSearchDB(gsQuery) = False Then
+            If fSearchDB(strQuery) = False Then
                 MsgBox("No records found.", MsgBoxStyle.OkOnly, gvMsgHeader)
             Else
                 ' The count comes from the default view, so it reflects any filter set on that
