@@ -192,14 +192,14 @@ Partial Public Class frmMain
     End Sub
     Private Sub btnInput_Delete_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnInput_Delete.Click, mitPop_Delete.Click
         Dim I As Integer
-        Dim intCtr As Integer
+        Dim intAnswer As Integer
 
         If txtDetails_Title.Text = "" Then
             MsgBox("No record to delete.", Nothing, gvMsgHeader)
             Exit Sub
         End If
-        intCtr = MsgBox("Ok to delete this record?", MsgBoxStyle.YesNo, gvMsgHeader)
-        If intCtr = MsgBoxResult.Yes Then
+        intAnswer = MsgBox("Ok to delete this record?", MsgBoxStyle.YesNo, gvMsgHeader)
+        If intAnswer = MsgBoxResult.Yes Then
             ' -1 is passed when the grid has no current row.
             If dgdEnquire.CurrentRowIndex > -1 And dgdEnquire.Item(dgdEnquire.CurrentRowIndex, 0) & "" <> "" Then
                 I = dgdEnquire.CurrentRowIndex
